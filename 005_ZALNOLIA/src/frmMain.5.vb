@@ -25,7 +25,7 @@ Partial Public Class frmMain
         Try
             Dim str_ As String() = Split(lastUpDate, ".")
 
-            Dim lastDate As DateTime
+            Dim lastDate As System.DateTime
 
             ' lastUpDate is read as day.month.year and built up from DateTime.MinValue. For
             ' example, "15.06.2023" goes Jan 1 year 1 +14 days, +5 months, +2022 years, giving

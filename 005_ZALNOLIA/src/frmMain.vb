@@ -28,10 +28,25 @@ Partial Public Class frmMain
     ''' </summary>
     Dim systemRTC As modFunctions.DateTime
 
-    Const BUFSIZ As Int32 = 8191
     Const SOM As Byte = 170
     Const MAX_FAIL As Integer = 10
     Private DATA_NAME As String
+
+    Public Enum messageTypes
+        message_307_memory_read
+        message_307_memory_write
+        message_307_read_measurement_values
+    End Enum
+
+    Public Enum webMessageTypes
+        web_message_update_version
+    End Enum
+
+    Public Enum notifyMessage
+        warning
+        update
+        info
+    End Enum
 
     Dim inrpt, inwpt As Integer ' In buffer array index
     ''' <summary>

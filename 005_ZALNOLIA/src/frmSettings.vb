@@ -19,7 +19,7 @@ Public Class frmSettings
 
         Dim serialPort2() As String
         Dim index1 As Integer
-        Dim portNames() As String = SerialPort.GetPortNames()
+        Dim portNames() As String = IO.Ports.SerialPort.GetPortNames()
         Dim index2 As Integer
         Dim port As String
         Dim gsmPort As String
@@ -32,7 +32,7 @@ Public Class frmSettings
         Next
 
 
-        serialPort2 = SerialPort.GetPortNames()
+        serialPort2 = IO.Ports.SerialPort.GetPortNames()
 
         For Each gsmPort In portNames
             cmbGSMport.Items.Add(New Mylist(gsmPort, CStr(index2)))
