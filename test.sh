@@ -1,7 +1,18 @@
 #!/usr/bin/env bash
-# Builds every part and runs the tests under Mono (forms on an Xvfb display when none is set).
+# Builds every part (the tests reference them all) and runs the tests under Mono, forms on an Xvfb
+# display when none is set.
 set -euo pipefail
 root="$(cd "$(dirname "$0")" && pwd)"
-for p in 002_ixvoVan/src/ixvoVan.csproj 001_AxixvoVan/src/AxixvoVan.csproj 003_ralvaFen/src/ralvaFen.vbproj 004_evveZa/src/evveZa.vbproj stubs/Stubs.vbproj; do
-  dotnet build "$root/$p" -nologo -v q
-done
+dotnet build "$root/Tests/ZALNOLIA.Tests.vbproj" -nologo -v q
+runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48"
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :97 -screen 0 1280x1024x24 & xvfb=$!
+  trap 'kill $xvfb' EXIT
+  export DISPLAY=:97
+  sleep 1
+fi
+# The runner sits beside the program's data files, so Application.StartupPath is where the program has them.
+cd "$root/Tests/bin/Debug/net48"
+cp "$runner"/xunit.* .
+MONO_IOMAP=all mono xunit.console.exe ZALNOLIA.Tests.dll -parallel none -noshadow | tee test.log
+awk '/Total:/ {gsub(",", ""); for (i = 1; i <= NF; i++) {if ($i == "Total:") t = $(i+1); if ($i == "Failed:") f = $(i+1)}} END {print "tests: " t - f " passed, " f " failed"}' test.log

@@ -43,6 +43,30 @@ Public Class frmGaugeSelect
         Dim frm As New frmGaugeSettings
         frm.ShowDialog()
     End Sub
+    ''' <summary>
+    ''' Ticks each gauge's check box as its entry in J33Y01A.xml is selected.
+    ''' </summary>
+    Private Sub setToDefault()
+        Dim ds As New DataSet
+        ds.ReadXml(System.IO.Path.Combine(Application.StartupPath, ggsFile))
+        For Each row As DataRow In ds.Tables("gauge").Rows
+            CType(Controls.Find(row("checkbox"), True)(0), CheckBox).Checked = row("selected")
+        Next
+        ds.Clear()
+    End Sub
+    ''' <summary>
+    ''' Stores the checked boxes as the selected gauge entries, which the gauge window reads.
+    ''' </summary>
+    Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim ds As New DataSet
+        ds.ReadXml(System.IO.Path.Combine(Application.StartupPath, ggsFile))
+        For Each row As DataRow In ds.Tables("gauge").Rows
+            row("selected") = CType(Controls.Find(row("checkbox"), True)(0), CheckBox).Checked.ToString()
+        Next
+        ds.AcceptChanges()
+        ds.WriteXml(System.IO.Path.Combine(Application.StartupPath, ggsFile))
+        Me.Close()
+    End Sub
     Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancel.Click
         Me.Close()
     End Sub

@@ -223,7 +223,7 @@ Partial Public Class frmMain
                     SIID = SIID.Trim()
                 End If
 
-                If System.IO.File.Exists(Application.StartupPath & " \Reports\INCOMING\RECEIVE" & yilBugun & dakikaBugun & ayBugun & ".xml") = False Then
+                If System.IO.File.Exists(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yilBugun & dakikaBugun & ayBugun & ".xml") = False Then
 over:
                     mynode = mydoc.CreateElement("cdata")
                     mynode.SetAttribute("id", pointer + 1)
@@ -253,7 +253,7 @@ over:
                     WriteMessage(SIID & "  " & saatBugun & ":" & milis & "    " & alarmString, True)
                 Else
                     buffReceive.ReadXml(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yilBugun & dakikaBugun & ayBugun & ".xml")
-                    If buffReceive.Tables(0).Rows.Count > 1 Then
+                    If buffReceive.Tables(0).Rows.Count > 0 Then
 
                         For idx = 0 To buffReceive.Tables(0).Rows.Count - 1
                             If buffReceive.Tables(0).Rows(idx).Item("id") >= pointer Then
@@ -470,8 +470,10 @@ over:
             End If
 
             If modemNoCarrier Then
-                gaugeForm.WindowState = FormWindowState.Normal
-                gaugeForm.Close()
+                If (Not IsNothing(gaugeForm)) Then
+                    gaugeForm.WindowState = FormWindowState.Normal
+                    gaugeForm.Close()
+                End If
                 receiveModemTimeOut = 0
 
                 WriteMessage("NO CARRIER LINE", True)

@@ -1443,6 +1443,7 @@ Partial Class frmMain
         Me.Controls.Add(Me.GroupBox7)
         Me.Controls.Add(Me.ProgressBar1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.Menu = Me.MainMenu1
         Me.Name = "frmMain"
         Me.grpChanges.ResumeLayout(False)
         Me.GroupBox9.ResumeLayout(False)

@@ -97,6 +97,7 @@ Partial Public Class frmMain
             SerialPortOne.Handshake = IO.Ports.Handshake.None
 
             SerialPortOne.Open()
+            If useSameGSM = 2 Then openGSMPort()
             Thread.Sleep(1500)
 
             Debug.Write("SYSTEM: Connection opened")
@@ -494,7 +495,7 @@ Partial Public Class frmMain
 
 
             If internetUpdate = True Then
-
+                checkForUpdates()
             End If
 
             'if networkEnable is checked it will be true

@@ -436,7 +436,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub btnDownloadParameters_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDownloadParameters_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWritetoDevice.Click
         If isDeviceConnected = True Then
             writeParameters()
         End If
@@ -447,7 +447,7 @@ Partial Public Class frmMain
         Me.Close()
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         Me.WindowState = FormWindowState.Normal
     End Sub
 
@@ -535,7 +535,7 @@ Partial Public Class frmMain
             SerialPortOne.Write("+++")
             Log("+++" & vbNewLine)
             Thread.Sleep(6000)
-            SerialPortOne.Write("ATH0")
+            SerialPortOne.Write("ATH0" & Chr(13))
             Log("ATH0" & vbNewLine)
             closeConnection()
             tmrReceiveSendModem.Stop()

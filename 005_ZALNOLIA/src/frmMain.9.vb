@@ -31,7 +31,7 @@ Partial Public Class frmMain
             Log("Local Checked" & Chr(13) & Chr(10))
         End If
     End Sub
-    Private Sub btnGPRS_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGPRS.CheckedChanged
+    Private Sub btnGPRS_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGPRS.CheckedChanged, btnLandMod.CheckedChanged
         If btnModem.Checked = True Or btnGPRS.Checked = True Or _
            btnLandMod.Checked = True Then
             Me.grpDownload.Visible = False
@@ -43,7 +43,7 @@ Partial Public Class frmMain
         End If
 
     End Sub
-    Private Sub btnParamSettings_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         System.GC.Collect()
         Call showParameterWindow()

@@ -17,7 +17,7 @@ Partial Public Class frmParameters
     Private showOperatingParam As Boolean
     Private showInputRelayParam As Boolean
     Private showWeeklySchedule As Boolean
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         'Open PRM paramteres File
         Try
             parameterHoursModified = False
@@ -89,7 +89,7 @@ Partial Public Class frmParameters
             Me.Close()
         End Try
     End Sub
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         Dim readParm As String
         'Read parameters from device
 
@@ -127,10 +127,10 @@ Partial Public Class frmParameters
     ''' result for saving to a file. Exactly one of the three save flags ends up True before the
     ''' form closes.
     ''' </summary>
-    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
         'restore values to the screen menu
         Try
-            If chooseDevice = 527 Or chooseDevice = 537 Or chooseDevice = 547 Then
+            If chooseDevice = "527" Or chooseDevice = "537" Or chooseDevice = "547" Then
                 restoreParameters527()
             Else
                 restoreParameters307()
@@ -145,17 +145,17 @@ Partial Public Class frmParameters
         End Try
     End Sub
     ''' <summary>
-    ''' Same as the file save handler, but marks the result for Save As.
+    ''' Same as the file save handler (saveToFile asks for the file name), and also marks Save As.
     ''' </summary>
-    Private Sub MenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem14.Click
         Try
-            If chooseDevice = 527 Or chooseDevice = 537 Or chooseDevice = 547 Then
+            If chooseDevice = "527" Or chooseDevice = "537" Or chooseDevice = "547" Then
                 restoreParameters527()
             Else
                 restoreParameters307()
             End If
             saveParametersToDevice = False
-            saveParametersToFile = False
+            saveParametersToFile = True
             saveAsParametersToFile = True
             Me.Close()
         Catch ex As Exception
@@ -164,7 +164,7 @@ Partial Public Class frmParameters
         End Try
     End Sub
 
-    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
         Me.Close()
     End Sub
     ''' <summary>
@@ -558,11 +558,11 @@ Partial Public Class frmParameters
         childCtl.Location = New Point(left + extra, 2)
         childCtl.Size = New Size(sbar.Panels(panelIndex).Width - extra, sbar.Height - 2)
     End Sub
-    Private Sub MenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem12.Click
         printToFile()
     End Sub
 
-    Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
         sendToPrinter()
     End Sub
     ''' <summary>

@@ -32,7 +32,7 @@ Partial Public Class frmParameters547
     Friend WithEvents dlgOpen As System.Windows.Forms.OpenFileDialog
     Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         Try
             Dim selectedFile As String
             Dim i As Short
@@ -104,7 +104,7 @@ Partial Public Class frmParameters547
     ''' Reads the parameters from the device. The read menu stays enabled, and the tabs are rebuilt,
     ''' only while a device is connected; otherwise the form closes with a message.
     ''' </summary>
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         mainForm.downloadParam()
         MenuItem2.Enabled = False
         parameterHoursModified = False
@@ -129,7 +129,7 @@ Partial Public Class frmParameters547
     ''' Exactly one save flag is set before the form closes. If restoreParameters throws, the flags
     ''' are left unchanged, but the form still closes.
     ''' </summary>
-    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
         Try
             restoreParameters()
             saveParametersToDevice = False
@@ -142,13 +142,13 @@ Partial Public Class frmParameters547
         End Try
     End Sub
     ''' <summary>
-    ''' Same as the Save handler, but it selects save-as by setting only saveAsParametersToFile.
+    ''' Same as the Save handler (saveToFile asks for the file name), and also marks Save As.
     ''' </summary>
-    Private Sub MenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem14.Click
         Try
             restoreParameters()
             saveParametersToDevice = False
-            saveParametersToFile = False
+            saveParametersToFile = True
             saveAsParametersToFile = True
             Me.Close()
         Catch ex As Exception
@@ -156,7 +156,7 @@ Partial Public Class frmParameters547
             Me.Close()
         End Try
     End Sub
-    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
         Me.Close()
     End Sub
 
@@ -557,11 +557,11 @@ Partial Public Class frmParameters547
 
     End Sub
     ' Print parameters to file
-    Private Sub MenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem12.Click
         printToFile()
     End Sub
     ' Send parameter printout to printer
-    Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
         sendToPrinter()
     End Sub
 
@@ -588,7 +588,7 @@ Partial Public Class frmParameters547
         Next
         formatParameterLabel = paramaterLabel.Substring(0, strLength)
     End Function
-    Private Sub frmParameters_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmParameters_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If isDeviceConnected = True Then
             MenuItem2.Enabled = True
         Else

@@ -3,7 +3,7 @@ Imports Scripting
 Public Class frmReportSelect
     Inherits System.Windows.Forms.Form
 
-    Private gaugeNames As Dictionary
+    Friend gaugeNames As Dictionary
     Private ctl As Control
     Private ctl2 As RadioButton
 
@@ -11,6 +11,20 @@ Public Class frmReportSelect
         MyBase.New()
         InitializeComponent()
         AddHandler Load, AddressOf frmReportSelect_Load
+    End Sub
+
+    ''' <summary>
+    ''' Maps each radio button to the gauge entry of the gauges file that names a check box of the
+    ''' same name; the entry's name is the data name the report file holds.
+    ''' </summary>
+    Private Sub frmReportSelect_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim ds As New DataSet
+        Dim row As DataRow
+        gaugeNames = New DictionaryClass
+        ds.ReadXml(ggsFile)
+        For Each row In ds.Tables("gauge").Rows
+            gaugeNames.Add(row("checkbox"), row("name"))
+        Next
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click

@@ -139,8 +139,8 @@ Public Class frmSettings
             ini.WriteString("Settings", "audible", chkAudibleWarning.Checked)
             ini.WriteString("Settings", "soundfile", txtSoundFile.Text)
             ini.WriteString("Settings", "language", itemDataLanguages.ItemData)
-            ini.WriteString("Settings", "serialport", cmbComPort.Text.Trim("COM"))
-            ini.WriteString("Settings", "GSMserialport", cmbGSMport.Text.Trim("COM"))
+            ini.WriteString("Settings", "serialport", ExtractNumbers(cmbComPort.Text))
+            ini.WriteString("Settings", "GSMserialport", ExtractNumbers(cmbGSMport.Text))
             ' Codes 1, 2 and 3 must match the mapping used when loading. If no option is checked,
             ' the old value in the file stays.
             If chkSameGSM.Checked Then
@@ -269,7 +269,7 @@ Public Class frmSettings
                 End If
             Next
 
-            For i = 0 To cmbComPort.Items.Count
+            For i = 0 To cmbComPort.Items.Count - 1
                 If cmbComPort.Items(i).ToString <> "" Then
                     ' The stored port is compared after prefixing "COM", so the INI must hold only
                     ' the part after it.
@@ -281,7 +281,7 @@ Public Class frmSettings
             Next
 
 
-            For i = 0 To cmbGSMport.Items.Count
+            For i = 0 To cmbGSMport.Items.Count - 1
                 If cmbGSMport.Items(i).ToString <> "" Then
                     If cmbGSMport.Items(i).ToString = "COM" & ini.GetString("Settings", "GSMserialport", "") Then
                         cmbGSMport.SelectedIndex = i

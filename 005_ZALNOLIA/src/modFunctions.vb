@@ -544,6 +544,7 @@ ErrMsg1:
     ''' </summary>
     <STAThread()> _
     Public Sub main()
+        LocRM = New System.Resources.ResourceManager("ZALNOLIA.strResources", GetType(frmMain).Assembly)
         paramWindow = New frmParameters
         Application.Run(mainSettings)
 
@@ -662,6 +663,7 @@ ErrMsg1:
             If ctl.Name = gaugeName Then
                 If ctl.GetType().ToString() = "AxdtkmGauge1.AxctlGauge" Then
                     Dim ctlTestGauge As New AxdtkmGauge1.AxctlGauge
+                    ctlTestGauge = GetControl(frmCtl, ctl.Name)
                     getGauge1 = ctlTestGauge
                 End If
 

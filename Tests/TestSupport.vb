@@ -1,0 +1,72 @@
+Imports System.Reflection
+
+''' <summary>
+''' What the tests share: the program's registry key, a main window made as modFunctions.main makes
+''' it, calls to the program's private members, and data files restored after a test changes them.
+''' </summary>
+Public Module TestSupport
+
+    ''' <summary>Seeds the key the installer makes; frmMain's constructor and Init read it.</summary>
+    Public Sub SeedRegistry()
+        Using key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\NORBETEC\DKG307")
+            If key.GetValue("s_ver") Is Nothing Then
+                key.SetValue("l_tr", False)
+                key.SetValue("l_en", True)
+                key.SetValue("l_de", False)
+                key.SetValue("s_con", 0)
+                key.SetValue("s_upd", Now.ToString("dd.MM.yyyy"))
+                key.SetValue("s_ver", "2.026")
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>The main window after its Load (Init), as the program shows it.</summary>
+    Public Function NewMainWindow() As frmMain
+        SeedRegistry()
+        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        modFunctions.saveOptions = True
+        Dim form As New frmMain
+        modFunctions.mainForm = form
+        CallPrivate(form, "frmMain_Load", form, EventArgs.Empty)
+        Return form
+    End Function
+
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args As Object()) As Object
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+        Dim type As Type = If(TypeOf target Is Type, CType(target, Type), target.GetType())
+        Dim method As MethodInfo = type.GetMethods(flags).First(Function(m) m.Name = name AndAlso m.GetParameters().Length = args.Length)
+        Try
+            Return method.Invoke(If(TypeOf target Is Type, Nothing, target), args)
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Function
+
+    Public Function GetPrivate(ByVal target As Object, ByVal name As String) As Object
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        Return target.GetType().GetField(name, flags).GetValue(target)
+    End Function
+
+    ''' <summary>Keeps a copy of the named data files and puts them back when disposed.</summary>
+    Public Class KeptFiles
+        Implements IDisposable
+        Private ReadOnly copies As New Dictionary(Of String, Byte())
+
+        Public Sub New(ByVal ParamArray names As String())
+            For Each name In names
+                Dim path As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name)
+                copies(path) = If(File.Exists(path), File.ReadAllBytes(path), Nothing)
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            For Each pair In copies
+                If pair.Value Is Nothing Then
+                    File.Delete(pair.Key)
+                Else
+                    File.WriteAllBytes(pair.Key, pair.Value)
+                End If
+            Next
+        End Sub
+    End Class
+End Module
