@@ -24,9 +24,9 @@ if [ ! -f "$reg/values.xml" ]; then
 <value name="l_tr" type="string">False</value>
 <value name="l_en" type="string">True</value>
 <value name="l_de" type="string">False</value>
-<value name="s_con" type="int">0</value>
+<value name="s_con" type="string">False</value>
 <value name="s_upd" type="string">$(date +%d.%m.%Y)</value>
-<value name="s_ver" type="string">2.026</value>
+<value name="s_ver" type="string">2,026</value>
 </values>
 XML
 fi

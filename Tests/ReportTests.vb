@@ -4,7 +4,7 @@ Public Class ReportTests
     <Fact>
     Public Sub LoggedValuesComeBackForTheirNameAndDayInOrder()
         Using New KeptFiles("reports/report.txt")
-            Dim form As frmMain = NewMainWindow()
+            Dim form As frmMain = MainWindow()
             gaugeValues.RemoveAll()
             gaugeValues.Item("Battery Voltage") = 12.5
             gaugeValues.Item("Oil Pressure") = 4.2
@@ -21,7 +21,6 @@ Public Class ReportTests
             Loop
             Assert.Equal({"12.5", "12.75"}, values.Skip(values.Count - 2).ToArray())
             Assert.True(getReportTXT("Battery Voltage", "19990101").EOF)
-            form.Dispose()
         End Using
     End Sub
 End Class

@@ -20,15 +20,22 @@ Public Module TestSupport
         End Using
     End Sub
 
-    ''' <summary>The main window after its Load (Init), as the program shows it.</summary>
-    Public Function NewMainWindow() As frmMain
-        SeedRegistry()
-        Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        modFunctions.saveOptions = True
-        Dim form As New frmMain
-        modFunctions.mainForm = form
-        CallPrivate(form, "frmMain_Load", form, EventArgs.Empty)
-        Return form
+    Private window As frmMain
+
+    ''' <summary>
+    ''' The main window after its Load (Init), as the program shows it. The program makes one, which
+    ''' holds the log file open, so the tests share it.
+    ''' </summary>
+    Public Function MainWindow() As frmMain
+        If window Is Nothing Then
+            SeedRegistry()
+            Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+            modFunctions.saveOptions = True
+            window = New frmMain
+            modFunctions.mainForm = window
+            window.Show()
+        End If
+        Return window
     End Function
 
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args As Object()) As Object

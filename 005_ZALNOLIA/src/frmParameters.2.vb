@@ -471,10 +471,11 @@ Partial Public Class frmParameters
 
                     i = i + 1
                 ElseIf i = 4 Then
-                    ' Run hours are scaled by 100 (&H64) and split into counts of &H100000, &H1000
-                    ' and 16, plus a remainder below 16. Example: 5 hours gives 500, so uComb = 31
-                    ' and uSc = 4 (31 * 16 + 4). Non-numeric text throws FormatException.
-                    longTypeValue = Convert.ToInt64(c.Text) * &H64
+                    ' Run hours (with their two decimals) are scaled by 100 and split into counts of
+                    ' &H100000, &H1000 and 16, plus a remainder below 16. Example: 5 hours gives
+                    ' 500, so uComb = 31 and uSc = 4 (31 * 16 + 4). Non-numeric text throws
+                    ' FormatException.
+                    longTypeValue = formatDataValueReverse(c.Text, "x0.01")
 
                     If longTypeValue >= &H100000 Then
                         yuzlerComb = longTypeValue / &H100000

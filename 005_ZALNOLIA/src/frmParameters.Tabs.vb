@@ -36,13 +36,15 @@ Module modParameterTabs
 
     ''' <summary>
     ''' Stored value to screen text: shown = stored × F, written with the invariant culture
-    ''' ("1.5" also under the Turkish culture). Text values (telephone numbers, site id) are shown
-    ''' as they are.
+    ''' ("1.5" also under the Turkish culture). Text passed in (telephone numbers, site id, or a
+    ''' number already made text with CStr) is shown as it is when F is 1, else read as a number
+    ''' and scaled.
     ''' </summary>
     Public Function formatDataValue(ByVal value As Object, ByVal type As String) As String
+        Dim factor As Double = typeFactor(type)
         If value Is Nothing Then Return ""
-        If TypeOf value Is String Then Return CStr(value)
-        Return Math.Round(CDbl(value) * typeFactor(type), 3).ToString(Globalization.CultureInfo.InvariantCulture)
+        If TypeOf value Is String And factor = 1 Then Return CStr(value)
+        Return Math.Round(CDbl(value) * factor, 3).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>

@@ -407,12 +407,12 @@ Partial Public Class frmParameters
                     g = g + 1
 
                 ElseIf g = 4 Then
-                    ' The hours entry is multiplied by 100 and split into 2^20 day units, 4096
-                    ' hour units and 16 minute units, with the remainder in xminute. VB "/"
-                    ' divides as Double and the assignment to Integer rounds to nearest, ties to
-                    ' even, while Mod is exact. For example, 50 gives 5000: hour 1, remainder 904,
-                    ' minute 56 (56.5 rounded), xminute 8.
-                    Dim saat As Long = Convert.ToInt64(cBase.Text) * 100
+                    ' The hours entry (with its two decimals) is multiplied by 100 and split into
+                    ' 2^20 day units, 4096 hour units and 16 minute units, with the remainder in
+                    ' xminute. VB "/" divides as Double and the assignment to Integer rounds to
+                    ' nearest, ties to even, while Mod is exact. For example, 50 gives 5000: hour 1,
+                    ' remainder 904, minute 56 (56.5 rounded), xminute 8.
+                    Dim saat As Long = formatDataValueReverse(cBase.Text, "x0.01")
                     Dim day As Integer
                     Dim xday As Double
                     Dim hour As Integer

@@ -22,99 +22,100 @@ Partial Public Class frmParameters547
             If d.GetType().ToString() = "System.Windows.Forms.TextBox" Then
 
                 If sayac = 0 Then
-                    ' CDbl throws on empty or non-numeric text. That stops the whole method before
-                    ' the later tabs are read and before overWriteProgramMessage527 runs.
-                    lcd_contrast = formatDataValueReverse(CDbl(d.Text), "1")
+                    ' formatDataValueReverse throws on empty or non-numeric text. That stops the
+                    ' whole method before the later tabs are read and before
+                    ' overWriteProgramMessage527 runs.
+                    lcd_contrast = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 1 Then
-                    secondaryLang = formatDataValueReverse(CDbl(d.Text), "1")
+                    secondaryLang = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 2 Then
-                    opmode1_4 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode1_4 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 3 Then
-                    opmode4_67 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode4_67 = formatDataValueReverse(d.Text, "1")
                     ' The last two characters become bits 7 and 6 of OPMODE_4. Substring throws if
                     ' the string is shorter than two characters.
                     cevrilen1Opmode4_67 = (LongToBinary(opmode4_67, True))
                     cevrilen2Opmode4_67 = cevrilen1Opmode4_67.Substring(cevrilen1Opmode4_67.Length - 2, 2)
                     sayac += 1
                 ElseIf sayac = 4 Then
-                    HOLDOFF = formatDataValueReverse(CDbl(d.Text), "1")
+                    HOLDOFF = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 5 Then
-                    HORN_TIM = formatDataValueReverse(CDbl(d.Text), "1")
+                    HORN_TIM = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 6 Then
-                    opmode1_7 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode1_7 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 7 Then
-                    opmode1_2 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode1_2 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 8 Then
-                    opmode1_5 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode1_5 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 9 Then
-                    ExerStartDay = formatDataValueReverse(CDbl(d.Text), "1")
+                    ExerStartDay = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 10 Then
-                    ExerDuration = formatDataValueReverse(CDbl(d.Text), "x10")
+                    ExerDuration = formatDataValueReverse(d.Text, "x10")
                     sayac += 1
                 ElseIf sayac = 11 Then
-                    opmode2_1 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode2_1 = formatDataValueReverse(d.Text, "1")
                     cevrilen1Opmode2_1 = LongToBinary(opmode2_1, True)
                     cevrilen2Opmode2_1 = cevrilen1Opmode2_1.Substring(cevrilen1Opmode2_1.Length - 1, 1)
                     sayac += 1
                 ElseIf sayac = 12 Then
-                    opmode3_01 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode3_01 = formatDataValueReverse(d.Text, "1")
                     cevrilen1Opmode3_01 = LongToBinary(opmode3_01, True)
                     ' These two characters become bits 1 and 0 of OPMODE_3.
                     cevrilen2Opmode3_01 = cevrilen1Opmode3_01.Substring(cevrilen1Opmode3_01.Length - 2, 2)
                     sayac += 1
                 ElseIf sayac = 13 Then
-                    opmode1_6 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode1_6 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 14 Then
-                    opmode1_1 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode1_1 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 15 Then
-                    opmode4_01 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode4_01 = formatDataValueReverse(d.Text, "1")
                     cevrilen1Opmode4_01 = LongToBinary(opmode4_01, True)
                     ' These two characters become bits 1 and 0 of OPMODE_4.
                     cevrilen2Opmode4_01 = cevrilen1Opmode4_01.Substring(cevrilen1Opmode4_01.Length - 2, 2)
                     sayac += 1
                 ElseIf sayac = 16 Then
-                    opmode2_0 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode2_0 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 17 Then
-                    opmode2_6 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode2_6 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 18 Then
-                    opmode2_7 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode2_7 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 19 Then
-                    MOD_ADDRESS = formatDataValueReverse(CDbl(d.Text), "1")
+                    MOD_ADDRESS = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 20 Then
-                    opmode4_4 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode4_4 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 21 Then
-                    opmode4_5 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode4_5 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 22 Then
-                    MAX_RUNTIM = formatDataValueReverse(CDbl(d.Text), "1")
+                    MAX_RUNTIM = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 23 Then
-                    CLK_ADJ = formatDataValueReverse(CDbl(d.Text), "1")
+                    CLK_ADJ = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 24 Then
-                    VOLT_HYST = formatDataValueReverse(CDbl(d.Text), "1")
+                    VOLT_HYST = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 25 Then
-                    opmode2_5 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode2_5 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 26 Then
-                    crank_teeth_count = formatDataValueReverse(CDbl(d.Text), "1")
+                    crank_teeth_count = formatDataValueReverse(d.Text, "1")
 
                 End If
 
@@ -130,7 +131,7 @@ Partial Public Class frmParameters547
             If (d.GetType().ToString().Contains("System.Windows.Forms.TextBox")) Then
 
                 If (sayac = 0) Then
-                    RATIO.Value = formatDataValueReverse(CDbl(d.Text), "1")
+                    RATIO.Value = formatDataValueReverse(d.Text, "1")
                     ' The two-byte field is split here so that LowByte and HighByte always match
                     ' the Value just read.
                     RATIO.LowByte = loByte(RATIO.Value)
@@ -138,71 +139,71 @@ Partial Public Class frmParameters547
                     sayac += 1
 
                 ElseIf (sayac = 1) Then
-                    OVERCURR.Value = formatDataValueReverse(CDbl(d.Text), "1")
+                    OVERCURR.Value = formatDataValueReverse(d.Text, "1")
                     OVERCURR.LowByte = loByte(OVERCURR.Value)
                     OVERCURR.HighByte = hiByte(OVERCURR.Value)
                     sayac += 1
 
                 ElseIf (sayac = 2) Then
-                    EXC_POWER.Value = formatDataValueReverse(CDbl(d.Text), "1")
+                    EXC_POWER.Value = formatDataValueReverse(d.Text, "1")
                     EXC_POWER.LowByte = loByte(EXC_POWER.Value)
                     EXC_POWER.HighByte = hiByte(EXC_POWER.Value)
                     sayac += 1
 
                 ElseIf (sayac = 3) Then
-                    OVL_TIMOUT = formatDataValueReverse(CDbl(d.Text), "1")
+                    OVL_TIMOUT = formatDataValueReverse(d.Text, "1")
                     sayac += 1
 
                 ElseIf (sayac = 4) Then
-                    MAINS_LOW = formatDataValueReverse(CDbl(d.Text), "x2")
+                    MAINS_LOW = formatDataValueReverse(d.Text, "x2")
                     sayac += 1
 
                 ElseIf (sayac = 5) Then
-                    MAINS_HIGH = formatDataValueReverse(CDbl(d.Text), "x2")
+                    MAINS_HIGH = formatDataValueReverse(d.Text, "x2")
                     sayac += 1
 
                 ElseIf (sayac = 6) Then
 
-                    GEN_LOW = formatDataValueReverse(CDbl(d.Text), "x2")
+                    GEN_LOW = formatDataValueReverse(d.Text, "x2")
                     sayac += 1
                 ElseIf (sayac = 7) Then
-                    GEN_HIGH = formatDataValueReverse(CDbl(d.Text), "x2")
+                    GEN_HIGH = formatDataValueReverse(d.Text, "x2")
                     sayac += 1
                 ElseIf (sayac = 8) Then
-                    BAT_LOW = formatDataValueReverse(CDbl(d.Text), "x0.2")
+                    BAT_LOW = formatDataValueReverse(d.Text, "x0.2")
                     sayac += 1
 
                 ElseIf (sayac = 9) Then
 
-                    BAT_WARN = formatDataValueReverse(CDbl(d.Text), "x0.2")
+                    BAT_WARN = formatDataValueReverse(d.Text, "x0.2")
                     sayac += 1
 
                 ElseIf (sayac = 10) Then
-                    BAT_STOP = formatDataValueReverse(CDbl(d.Text), "x0.2")
+                    BAT_STOP = formatDataValueReverse(d.Text, "x0.2")
                     sayac += 1
 
                 ElseIf (sayac = 11) Then
-                    LINE_TIM = formatDataValueReverse(CDbl(d.Text), "x0.5")
+                    LINE_TIM = formatDataValueReverse(d.Text, "x0.5")
                     sayac += 1
 
                 ElseIf (sayac = 12) Then
-                    GC_TIM = formatDataValueReverse(CDbl(d.Text), "1")
+                    GC_TIM = formatDataValueReverse(d.Text, "1")
                     sayac += 1
 
                 ElseIf (sayac = 13) Then
-                    MC_TIM = formatDataValueReverse(CDbl(d.Text), "1")
+                    MC_TIM = formatDataValueReverse(d.Text, "1")
                     sayac += 1
 
                 ElseIf (sayac = 14) Then
 
-                    opmode4_2 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode4_2 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
 
                 ElseIf (sayac = 15) Then
-                    shed_low = formatDataValueReverse(CDbl(d.Text), "1")
+                    shed_low = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf (sayac = 16) Then
-                    shed_high = formatDataValueReverse(CDbl(d.Text), "1")
+                    shed_high = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 End If
             End If
@@ -216,97 +217,97 @@ Partial Public Class frmParameters547
             If d.GetType().ToString() = "System.Windows.Forms.TextBox" Then
 
                 If sayac = 0 Then
-                    FR_L_STOP = formatDataValueReverse(CDbl(d.Text), "1")
+                    FR_L_STOP = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 1 Then
-                    FR_L_WARN = formatDataValueReverse(CDbl(d.Text), "1")
+                    FR_L_WARN = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 2 Then
-                    FR_H_WARN = formatDataValueReverse(CDbl(d.Text), "1")
+                    FR_H_WARN = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 3 Then
-                    FR_H_STOP = formatDataValueReverse(CDbl(d.Text), "1")
+                    FR_H_STOP = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 4 Then
-                    OIL_WARN = formatDataValueReverse(CDbl(d.Text), "x0.1")
+                    OIL_WARN = formatDataValueReverse(d.Text, "x0.1")
                     sayac += 1
                 ElseIf sayac = 5 Then
-                    OIL_STOP = formatDataValueReverse(CDbl(d.Text), "x0.1")
+                    OIL_STOP = formatDataValueReverse(d.Text, "x0.1")
                     sayac += 1
                 ElseIf sayac = 6 Then
-                    TEMP_WARN = formatDataValueReverse(CDbl(d.Text), "1")
+                    TEMP_WARN = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 7 Then
-                    TEMP_STOP = formatDataValueReverse(CDbl(d.Text), "1")
+                    TEMP_STOP = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 8 Then
-                    OIL_SENSOR = formatDataValueReverse(CDbl(d.Text), "1")
+                    OIL_SENSOR = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 9 Then
-                    TEMP_SENSOR = formatDataValueReverse(CDbl(d.Text), "1")
+                    TEMP_SENSOR = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 10 Then
-                    HEAT_TEMP = formatDataValueReverse(CDbl(d.Text), "1")
+                    HEAT_TEMP = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 11 Then
-                    engine_start_delay = formatDataValueReverse(CDbl(d.Text), "1")
+                    engine_start_delay = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 12 Then
-                    PREH_TIM = formatDataValueReverse(CDbl(d.Text), "1")
+                    PREH_TIM = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 13 Then
-                    START_TIM = formatDataValueReverse(CDbl(d.Text), "1")
+                    START_TIM = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 14 Then
-                    ST_WT_TIM = formatDataValueReverse(CDbl(d.Text), "1")
+                    ST_WT_TIM = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 15 Then
-                    HEAT_TIM = formatDataValueReverse(CDbl(d.Text), "1")
+                    HEAT_TIM = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 16 Then
-                    COOL_TIM = formatDataValueReverse(CDbl(d.Text), "x0.5")
+                    COOL_TIM = formatDataValueReverse(d.Text, "x0.5")
                     sayac += 1
                 ElseIf sayac = 17 Then
-                    STOP_TIM = formatDataValueReverse(CDbl(d.Text), "1")
+                    STOP_TIM = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 18 Then
-                    STARTS = formatDataValueReverse(CDbl(d.Text), "1")
+                    STARTS = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 19 Then
-                    opmode1_0 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode1_0 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 20 Then
-                    SERV_HOURS = formatDataValueReverse(CDbl(d.Text), "x50")
+                    SERV_HOURS = formatDataValueReverse(d.Text, "x50")
                     sayac += 1
 
                 ElseIf sayac = 21 Then
-                    SERV_PER = formatDataValueReverse(CDbl(d.Text), "1")
+                    SERV_PER = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 22 Then
-                    opmode3_2 = formatDataValueReverse(CDbl(d.Text), "1")
+                    opmode3_2 = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 23 Then
-                    CANSEL = formatDataValueReverse(CDbl(d.Text), "1")
+                    CANSEL = formatDataValueReverse(d.Text, "1")
                     sayac += 1
 
                 ElseIf sayac = 24 Then
-                    MTR_SPEED = formatDataValueReverse(CDbl(d.Text), "1")
+                    MTR_SPEED = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 25 Then
-                    IDLE_TIM = formatDataValueReverse(CDbl(d.Text), "1")
+                    IDLE_TIM = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 26 Then
-                    GAS_TIM = formatDataValueReverse(CDbl(d.Text), "1")
+                    GAS_TIM = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 27 Then
-                    low_fuel_warning = formatDataValueReverse(CDbl(d.Text), "1")
+                    low_fuel_warning = formatDataValueReverse(d.Text, "1")
                     sayac += 1
                 ElseIf sayac = 28 Then
-                    low_fuel_shutdown = formatDataValueReverse(CDbl(d.Text), "1")
+                    low_fuel_shutdown = formatDataValueReverse(d.Text, "1")
                     sayac += 1
 
                 ElseIf sayac = 29 Then
-                    PASS.Value = formatDataValueReverse(CDbl(d.Text), "1")
+                    PASS.Value = formatDataValueReverse(d.Text, "1")
                     PASS.LowByte = loByte(PASS.Value)
                     PASS.HighByte = hiByte(PASS.Value)
                     sayac += 1
@@ -383,19 +384,19 @@ Partial Public Class frmParameters547
                     Dim indexR As Integer
                     indexR = (sayac - &H83) \ 2
                     If (sayac - &H83) Mod 2 = 0 Then
-                        OIL_TBL(indexR).Resistor = formatDataValueReverse(CDbl(d.Text), 0)
+                        OIL_TBL(indexR).Resistor = formatDataValueReverse(d.Text, 0)
                     Else
-                        OIL_TBL(indexR).Value = formatDataValueReverse(CDbl(d.Text), "x0.1")
+                        OIL_TBL(indexR).Value = formatDataValueReverse(d.Text, "x0.1")
                     End If
                 ElseIf sayac > &H8E Then
                     Dim indexR As Integer
                     indexR = (sayac - &H8F) \ 2
 
                     If (sayac - &H8F) Mod 2 = 0 Then
-                        TEMP_TBL(indexR).Resistor = formatDataValueReverse(CDbl(d.Text), 0)
+                        TEMP_TBL(indexR).Resistor = formatDataValueReverse(d.Text, 0)
 
                     Else
-                        TEMP_TBL(indexR).Value = formatDataValueReverse(CDbl(d.Text), 0)
+                        TEMP_TBL(indexR).Value = formatDataValueReverse(d.Text, 0)
                     End If
 
                 End If
@@ -460,10 +461,10 @@ Partial Public Class frmParameters547
 
 
                     Dim HOURS_Long As Long
-                    ' The entered hours are scaled by 100, then split into units of 1048576, 4096
-                    ' and 16, plus a remainder from 0 to 15. For 60 hours, 6000 gives L2 = 1 with
-                    ' 1904 left, then L3 = 119 and comb3 = 0.
-                    HOURS_Long = Convert.ToInt64(d.Text) * 100
+                    ' The entered hours (with their two decimals) are scaled by 100, then split into
+                    ' units of 1048576, 4096 and 16, plus a remainder from 0 to 15. For 60 hours,
+                    ' 6000 gives L2 = 1 with 1904 left, then L3 = 119 and comb3 = 0.
+                    HOURS_Long = formatDataValueReverse(d.Text, "x0.01")
 
                     Dim L1, L2, L3 As Integer
                     Dim comb1, comb2, comb3 As Double

@@ -2,7 +2,7 @@ Partial Public Class frmParameters547
     Inherits System.Windows.Forms.Form
 
     Private Sub initComponents()
-        ' Disabled at the start; nothing in this method enables it again.
+        ' Disabled while the tabs are built; enabled again on the last line.
         Me.MenuItem10.Enabled = False
         ' Tabs 0 to 5 are emptied first so that calling this again does not add a second set of
         ' controls on top of the first.
@@ -775,6 +775,7 @@ Partial Public Class frmParameters547
 
         createTabControl("pgm", programsOnlyPC(8), programTypesOnlyPC(8), 6, 200, 4, SIID, 21, 21)
 
+        Me.MenuItem10.Enabled = True
 
 
     End Sub

@@ -19,7 +19,7 @@ Public Class frmWarning
 
     End Sub
 
-    Private Sub frmWarning_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.LostFocus
+    Private Sub frmWarning_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Deactivate
 
         Me.Close()
 
