@@ -18,7 +18,9 @@ Namespace AxSHDocVw
         Public Sub Navigate(ByVal url As String)
             LocationURL = url
             Try
-                Using response = System.Net.WebRequest.Create(url).GetResponse(),
+                Dim request As System.Net.WebRequest = System.Net.WebRequest.Create(url)
+                request.ConnectionGroupName = "browser" ' its own connections, as a browser has
+                Using response = request.GetResponse(),
                       reader As New System.IO.StreamReader(response.GetResponseStream())
                     Dim html As String = reader.ReadToEnd()
                     html = System.Text.RegularExpressions.Regex.Replace(html, "<(br|/p|/li|/h\d|/tr)[^>]*>", vbCrLf, System.Text.RegularExpressions.RegexOptions.IgnoreCase)

@@ -224,9 +224,10 @@ Partial Public Class frmMain
                 If SerialPortOne.IsOpen = True Then
                     tms_length = SerialPortOne.BytesToRead
                     ' An upper bound of tms_length gives one spare element; only the first
-                    ' tms_length bytes are filled. With nothing waiting, the loop body never runs.
+                    ' tms_length bytes are filled. With nothing waiting, nothing is read (a Read of
+                    ' zero bytes would wait for the next byte) and the loop body never runs.
                     ReDim data(tms_length)
-                    SerialPortOne.Read(data, 0, tms_length)
+                    If tms_length > 0 Then SerialPortOne.Read(data, 0, tms_length)
                     For Index = 0 To (tms_length - 1)
                         Application.DoEvents()
                         recieveHandler = data(Index)

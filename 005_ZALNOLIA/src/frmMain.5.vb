@@ -51,7 +51,7 @@ Partial Public Class frmMain
 
                 ' Both versions become one decimal number in the current culture, with "." turned
                 ' into ",". For example, "2.10" and "2.9" compare as 2.1 and 2.9. If the web call
-                ' fails, the error goes to the Catch below.
+                ' fails, getWebMessage returns Nothing, which counts as 0, so no window opens.
                 If CDbl(srtHigh) > CDbl(strLow) Then
 
 

@@ -195,11 +195,11 @@ Partial Public Class frmMain
                         Dim r1 As Long
                         Dim r2 As Long
                         r1 = "200" + Hex(systemRTC.Year) + Hex(systemRTC.Month) + Hex(systemRTC.Day) + (Hex(systemRTC.Hour)) + (Hex(systemRTC.Minute)) + (Hex(systemRTC.Second))
-                        r2 = RTC.Year + RTC.Month + RTC.Day + RTC.Hour + RTC.Minute + RTC.Second
+                        r2 = Val(RTC.Year + RTC.Month + RTC.Day + RTC.Hour + RTC.Minute + RTC.Second)
                         Dim result As Long
                         result = r1 - r2
                         ' The device clock is rewritten only when result exceeds 30. A smaller
-                        ' difference is left alone.
+                        ' difference is left alone. A device clock not read yet counts as 0.
                         If result > 30 Then saveRTC()
                         If GaugeAcik = False Then
                             If registiringNetworkOnce = False Then
@@ -219,7 +219,7 @@ Partial Public Class frmMain
             timeOutCheck()
             ' Bytes are pulled one at a time, and the parse state carries over between ticks, so a
             ' frame may arrive across several ticks.
-            Do While ibufLen() > 1
+            Do While ibufLen() > 0
                 Dim d As Integer
                 Dim tmp As Integer
                 'get one character

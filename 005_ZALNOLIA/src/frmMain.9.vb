@@ -18,17 +18,18 @@ Partial Public Class frmMain
 
     Private Sub btnModem_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnModem.CheckedChanged
         ' Any of the three modem options hides the local download group and sets frmMainModem. The
-        ' download group shows again only when none of them is checked.
+        ' download group shows again only when none of them is checked. Init checks this box from
+        ' settings.ini before the log file is opened, so nothing is logged then.
         If btnModem.Checked = True Or btnGPRS.Checked = True Or _
            btnLandMod.Checked = True Then
             Me.grpDownload.Visible = False
             frmMainModem = True
-            Log("Modem Checked" & Chr(13) & Chr(10))
+            If (Not IsNothing(sLog)) Then Log("Modem Checked" & Chr(13) & Chr(10))
         Else
             Me.grpDownload.Visible = True
             Me.grpDownload.Enabled = True
             frmMainModem = False
-            Log("Local Checked" & Chr(13) & Chr(10))
+            If (Not IsNothing(sLog)) Then Log("Local Checked" & Chr(13) & Chr(10))
         End If
     End Sub
     Private Sub btnGPRS_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGPRS.CheckedChanged, btnLandMod.CheckedChanged
