@@ -14,5 +14,7 @@ fi
 # The runner sits beside the program's data files, so Application.StartupPath is where the program has them.
 cd "$root/Tests/bin/Debug/net48"
 cp "$runner"/xunit.* .
-MONO_IOMAP=all mono xunit.console.exe ZALNOLIA.Tests.dll -parallel none -noshadow | tee test.log
+status=0
+MONO_IOMAP=all mono xunit.console.exe ZALNOLIA.Tests.dll -parallel none -noshadow | tee test.log || status=$?
 awk '/Total:/ {gsub(",", ""); for (i = 1; i <= NF; i++) {if ($i == "Total:") t = $(i+1); if ($i == "Failed:") f = $(i+1)}} END {print "tests: " t - f " passed, " f " failed"}' test.log
+exit $status

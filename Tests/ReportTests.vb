@@ -24,3 +24,34 @@ Public Class ReportTests
         End Using
     End Sub
 End Class
+
+''' <summary>Issue 7: the report chart reads the chosen measurement's rows of a day.</summary>
+Public Class ChartTests
+
+    <Fact>
+    Public Sub OkShowsTheDaysValuesOrAsksForAChoice()
+        Using New KeptFiles("reports/report.txt")
+            MainWindow()
+            File.WriteAllText(reportFile, "data_name|data_value|data_date" & vbCrLf & "AV|12.5|" & Now.ToString("yyyyMMdd") & "0815" & vbCrLf &
+                                           "AV|13.1|" & Now.ToString("yyyyMMdd") & "0930" & vbCrLf &
+                                           "WT|80|" & Now.ToString("yyyyMMdd") & "0930" & vbCrLf)
+            Dim selectWin As New frmReportSelect
+            chartForm = selectWin
+            selectWin.Show()
+            Dim messages = MessagesOf(Sub() selectWin.cmdOK.PerformClick())
+            Assert.Equal(1, messages.Count)
+            Assert.Contains(LocRM.GetString("errGraphSelect"), messages(0))
+
+            selectWin.chkAV.Checked = True
+            Dim before = Application.OpenForms.Cast(Of Form).ToList()
+            selectWin.cmdOK.PerformClick()
+            Dim chart = Application.OpenForms.OfType(Of frmChart)().Single(Function(f) Not before.Contains(f))
+            Assert.Equal({8.25, 9.5}, CType(GetPrivate(chart, "hours"), List(Of Double)).ToArray())
+            Assert.Equal({12.5, 13.1}, CType(GetPrivate(chart, "values"), List(Of Double)).ToArray())
+            chart.dtpDate.Value = Today.AddDays(-400)
+            Assert.Empty(CType(GetPrivate(chart, "values"), List(Of Double)))
+            chart.Close()
+            selectWin.Close()
+        End Using
+    End Sub
+End Class

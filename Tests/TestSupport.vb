@@ -38,6 +38,32 @@ Public Module TestSupport
         Return window
     End Function
 
+    ''' <summary>
+    ''' Runs action while closing each message box it opens (a person would click OK); returns their
+    ''' texts.
+    ''' </summary>
+    Public Function MessagesOf(ByVal action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim closer As New Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each open As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                        If open.GetType().Name.Contains("MessageBox") Then
+                                            ' Mono draws the message itself and keeps it in a field of the form.
+                                            texts.Add(String.Join(" ", open.GetType().GetFields(BindingFlags.Instance Or BindingFlags.NonPublic).
+                                                Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) CStr(f.GetValue(open))).ToArray()))
+                                            open.Close()
+                                        End If
+                                    Next
+                                End Sub
+        closer.Start()
+        Try
+            action()
+        Finally
+            closer.Dispose()
+        End Try
+        Return texts
+    End Function
+
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args As Object()) As Object
         Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
         Dim type As Type = If(TypeOf target Is Type, CType(target, Type), target.GetType())

@@ -173,7 +173,7 @@ Module modFunctions
     Public modemRutinAraSaat As String
     Public modemRutinAraDakika As String
 
-    Public mainForm As New frmMain
+    Public mainForm As frmMain
     Public mainSettings As New frmSettings
     Public paramWindow As New frmParameters
     Public paramWindow547 As New frmParameters547
