@@ -10,7 +10,6 @@ mode="${1:-}"
 dotnet build "$root/005_ZALNOLIA/src/ZALNOLIA.vbproj" -nologo -v q
 run="$root/005_ZALNOLIA/src/bin/Debug/net48"
 cd "$run"
-mkdir -p reports/OUTGOING reports/INCOMING
 gcc -shared -fPIC -o "$run/ptyioctl.so" "$root/stubs/ptyioctl.c" -ldl
 pids=()
 trap 'kill "${pids[@]}" 2>/dev/null || true' EXIT
@@ -34,7 +33,7 @@ fi
 # The PDF printer that stands in for a real one.
 if ! lpstat -p PDF >/dev/null 2>&1; then
   (pgrep -x cupsd >/dev/null || cupsd) && sleep 1
-  lpadmin -p PDF -E -v cups-pdf:/ -m CUPS-PDF_opt.ppd && lpadmin -d PDF
+  lpadmin -p PDF -E -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd && lpadmin -d PDF
 fi
 
 # The serial link: COM1 here for the program (listed by Mono as /dev/ttyUSB1), DEVICE for the stand-in.
@@ -44,7 +43,13 @@ for _ in 1 2 3 4 5 6 7 8 9 10; do [ -e "$run/DEVICE" ] && break; sleep 0.2; done
 ln -sf "$(readlink -f "$run/COM$port")" "/dev/ttyUSB$port"
 model=$(sed -n 's/^choosedDevice *= *//p' settings.ini | tr -d '\r' | grep -o '[0-9]\{3\}m\?' | head -1)
 if [ "$mode" = "--modem" ]; then
-  python3 -u "$root/stubs/modem.py" --port "$run/DEVICE" > "$run/modem.log" 2>&1 & pids+=($!)
+  # The GSM modem's own link, used when the settings send SMS on a second port (GSMseriBagli=2).
+  gsm=$(sed -n 's/^GSMserialport *= *//p' settings.ini | tr -d '\r')
+  socat pty,raw,echo=0,link="$run/COM$gsm" pty,raw,echo=0,link="$run/GSMDEVICE" & pids+=($!)
+  for _ in 1 2 3 4 5 6 7 8 9 10; do [ -e "$run/GSMDEVICE" ] && break; sleep 0.2; done
+  ln -sf "$(readlink -f "$run/COM$gsm")" "/dev/ttyUSB$gsm"
+  python3 -u "$root/stubs/modem.py" --model "${model:-527}" --port "$run/DEVICE" --gsm-port "$run/GSMDEVICE" > "$run/modem.log" 2>&1 & pids+=($!)
+  echo "modem stand-in: kill -USR1 $! makes an incoming alarm call"
 else
   python3 -u "$root/stubs/device.py" --model "${model:-527}" --port "$run/DEVICE" > "$run/device.log" 2>&1 & pids+=($!)
 fi

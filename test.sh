@@ -14,7 +14,9 @@ fi
 # The runner sits beside the program's data files, so Application.StartupPath is where the program has them.
 cd "$root/Tests/bin/Debug/net48"
 cp "$runner"/xunit.* .
+# The serial-line tests link a socat pseudo-terminal as the port; ptyioctl.so lets Mono open it.
+gcc -shared -fPIC -o ptyioctl.so "$root/stubs/ptyioctl.c" -ldl
 status=0
-MONO_IOMAP=all mono xunit.console.exe ZALNOLIA.Tests.dll -parallel none -noshadow | tee test.log || status=$?
+MONO_IOMAP=all LD_PRELOAD="$PWD/ptyioctl.so" mono xunit.console.exe ZALNOLIA.Tests.dll -parallel none -noshadow | tee test.log || status=$?
 awk '/Total:/ {gsub(",", ""); for (i = 1; i <= NF; i++) {if ($i == "Total:") t = $(i+1); if ($i == "Failed:") f = $(i+1)}} END {print "tests: " t - f " passed, " f " failed"}' test.log
 exit $status

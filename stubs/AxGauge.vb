@@ -1,6 +1,7 @@
 ' Stand-ins for the gauge ActiveX controls (AxdtkmGauge1..7.AxctlGauge). Mono cannot host ActiveX,
 ' so each is a plain control that draws the value it was last given through setVar, with its name,
-' unit and, when given, its scale (variables "name", "value", "unit", "min", "max").
+' unit and, when given, its scale (variables "name", "value", "unit", "min", "max"; numbers as the
+' caller's culture writes them).
 Namespace AxdtkmGauge
 
     Public Class GaugeControl
@@ -37,9 +38,9 @@ Namespace AxdtkmGauge
                 g.DrawString(getVar("name"), Font, brush, 4, 4)
                 g.DrawString((getVar("value") & " " & getVar("unit")).Trim(), big, brush, 4, Height \ 2 - 14)
                 Dim min, max, value As Double
-                If Double.TryParse(getVar("min"), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, min) AndAlso
-                   Double.TryParse(getVar("max"), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, max) AndAlso max > min Then
-                    Double.TryParse(getVar("value"), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, value)
+                If Double.TryParse(getVar("min"), Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, min) AndAlso
+                   Double.TryParse(getVar("max"), Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, max) AndAlso max > min Then
+                    Double.TryParse(getVar("value"), Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, value)
                     Dim share As Double = Math.Max(0, Math.Min(1, (value - min) / (max - min)))
                     g.DrawRectangle(Pens.Gray, 4, Height - 22, Width - 9, 10)
                     g.FillRectangle(brush, 5, Height - 21, CInt((Width - 10) * share), 9)

@@ -26,12 +26,18 @@ Measurement payload (106 bytes), words little-endian:
   99..105  clock, BCD: year (two digits), month, day, day of week, hour, minute, second
 
 The image is made at start with plausible values (or loaded from --image FILE, which then also
-keeps the writes). Site id: image bytes 289..308 of the 512-byte image.
+keeps the writes). Site id: image bytes 289..308 of the 512-byte image. The clock starts at the
+host's time plus --clock-offset. Measurements drift slowly around their nominal values and follow
+the run mode (test and load test run the generator); fuel below 20 % raises the low-fuel warning bit.
+
+It prints each request it receives, each change to its image, clock and run mode, and at most one
+line a second about the measurement frames it sends.
 
 Use as a program:  device.py --model 527 --port PATH [--log FILE] [--image FILE]
                    [--clock-offset SECONDS] [--set NAME=VALUE ...]
 Use as a library:  Controller(model, site_id=None, seed_values=None); feed(bytes) -> reply bytes;
-                   tick() -> unasked frames due now (b"" when none).
+                   tick() -> unasked frames due now (b"" when none); optional log= (a function
+                   taking a line), image=, clock_offset=; on_write is called after an image change.
 """
 
 import argparse
@@ -131,10 +137,12 @@ def make_image(model, site_id=None):
         img[130 + 4 * n:134 + 4 * n] = ohm.to_bytes(2, "little") + value.to_bytes(2, "little")
     img[186:204] = bytes(range(18))           # relay functions
     img[204:206] = (100).to_bytes(2, "little")  # current transformer ratio
-    img[206:225] = bytes([1, 1, 8, 10, 15, 98, 95, 55, 54, 45, 46, 250, 190, 250, 190, 10, 160, 150, 100])
+    img[206:225] = bytes([1, 1, 8, 10, 15, 98, 95, 55, 54, 45, 46, 230, 170, 230, 170, 10, 80, 75, 55])
     img[225:229] = (500).to_bytes(2, "little") + (300).to_bytes(2, "little")
     img[229:256] = bytes([5, 3, 50, 10, 6, 2, 10, 2, 60, 30, 1, 1, 0, 60, 0, 0, 5, 6, 0, 0,
                           0xD2, 0x04, 0, 0, 0, 0, 0])
+    if size == 256:
+        img[255] = ord("A")                   # serial letter (with the password word: A-1234)
     if size == 512:
         img[257:341] = b"\xff" * 84
         img[257:268] = bytes(int(c) for c in "05321234567")   # telephone 1
@@ -172,6 +180,9 @@ class Controller:
         self.fuel = float(self.seed_values.get("fuelLevel", 18.0))
         self.inbuf = bytearray()
         self.next_unasked = time.monotonic() + 1.0
+        self.polls = 0                        # polls and frames since the last measurement line
+        self.frames = 0
+        self.next_line = 0.0
 
     # -- clock ---------------------------------------------------------------------------------
     def now(self):
@@ -226,7 +237,7 @@ class Controller:
         part, data = payload[0], payload[1:]
         if code == 2:
             if part == 129:
-                self.log("<- poll (read part 129)")
+                self.polls += 1
                 return self.measurement_frame()
             if part == 128:
                 self.log("<- read clock")
@@ -332,13 +343,18 @@ class Controller:
         payload += bytes(int(v[name]) & 0xFF for name in BYTES)
         payload += self.clock_bytes()
         assert len(payload) == MEASUREMENT_LEN
-        self.log("-> measurements: mode %s, mains %.0f/%.0f/%.0f V %.1f Hz, gen %.0f V %.1f A, "
-                 "oil %.1f bar, %.0f C, fuel %.0f %%, batt %.1f V, alarms %s, clock %s"
-                 % (self.mode, v["networkVoltagePhaseR"], v["networkVoltagePhaseS"],
+        self.frames += 1
+        if time.monotonic() < self.next_line:  # one line a second at most
+            return frame(1, payload)
+        self.next_line = time.monotonic() + 1.0
+        self.log("-> %d measurement frame(s), %d on poll: mode %s, mains %.0f/%.0f/%.0f V %.1f Hz, "
+                 "gen %.0f V %.1f A, oil %.1f bar, %.0f C, fuel %.0f %%, batt %.1f V, alarms %s, clock %s"
+                 % (self.frames, self.polls, self.mode, v["networkVoltagePhaseR"], v["networkVoltagePhaseS"],
                     v["networkVoltagePhaseT"], v["networkFrequency"], v["generatorVoltagePhaseU"],
                     v["generatorCurrentPhaseU"], v["oilPressure"], v["waterTemperature"],
                     v["fuelLevel"], v["batteryVoltage"], payload[86:99].hex(),
                     self.now().strftime("%Y-%m-%d %H:%M:%S")))
+        self.frames = self.polls = 0
         return frame(1, payload)
 
 

@@ -16,7 +16,8 @@ Command mode (each command ends with CR; each command and reply is printed):
   AT+CMGF=1                  OK
   AT+CMGS=<number>           "> ", then the text up to Ctrl-Z; replies +CMGS: n and OK. Each SMS is
                              printed and appended to the SMS log (sms.log in the working folder)
-Data mode: "+++" returns to command mode (OK); the call stays up until ATH0.
+Data mode: "+++" returns to command mode (OK); the call stays up until ATH0, or until a command
+line comes in data mode, which stands for the program dropping DTR as it closes the port.
 
 Incoming alarm call: on SIGUSR1 the modem rings (RING every 3 s, 10 times at most) as the site of
 --call-in (SITE-IZMIR-02 unless given); answered with ATA it connects and plays that site with its
@@ -100,6 +101,14 @@ class Modem:
         now = time.monotonic() if now is None else now
         out = bytearray()
         while data:
+            if self.online and data[:2].upper() == b"AT" and not self.controller.inbuf:
+                # The program closed the port (DTR off) without hanging up: a real modem drops
+                # the call then. The pty carries no DTR, so a command line in data mode stands
+                # for it.
+                self.log("[%s] line dropped (command in data mode): hung up" % self.name)
+                self.controller = None
+                self.online = False
+                continue
             if self.online:
                 at = data.find(b"+++")
                 part, data = (data, b"") if at < 0 else (data[:at], data[at + 3:])

@@ -194,7 +194,7 @@ Partial Public Class frmMain
 
                         Dim r1 As Long
                         Dim r2 As Long
-                        r1 = "200" + Hex(systemRTC.Year) + Hex(systemRTC.Month) + Hex(systemRTC.Day) + (Hex(systemRTC.Hour)) + (Hex(systemRTC.Minute)) + (Hex(systemRTC.Second))
+                        r1 = "200" + formatHexData(Hex(systemRTC.Year)) + formatHexData(Hex(systemRTC.Month)) + formatHexData(Hex(systemRTC.Day)) + formatHexData(Hex(systemRTC.Hour)) + formatHexData(Hex(systemRTC.Minute)) + formatHexData(Hex(systemRTC.Second))
                         r2 = Val(RTC.Year + RTC.Month + RTC.Day + RTC.Hour + RTC.Minute + RTC.Second)
                         Dim result As Long
                         result = r1 - r2

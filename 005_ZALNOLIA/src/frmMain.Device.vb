@@ -116,15 +116,15 @@ Partial Public Class frmMain
                 SHUTDOWN3 = mesbuf(98)
 
                 ' RTC keeps the device clock in the text form the clock check of tmrRecieveData
-                ' builds from the PC clock ("200", then the BCD digits of each field), so the two
-                ' compare.
-                RTC.Year = "200" & Hex(mesbuf(99))
-                RTC.Month = Hex(mesbuf(100))
-                RTC.Day = Hex(mesbuf(101))
-                RTC.DayOfWeek = Hex(mesbuf(102))
-                RTC.Hour = Hex(mesbuf(103))
-                RTC.Minute = Hex(mesbuf(104))
-                RTC.Second = Hex(mesbuf(105))
+                ' builds from the PC clock ("200", then the two BCD digits of each field), so the
+                ' two compare.
+                RTC.Year = "200" & formatHexData(Hex(mesbuf(99)))
+                RTC.Month = formatHexData(Hex(mesbuf(100)))
+                RTC.Day = formatHexData(Hex(mesbuf(101)))
+                RTC.DayOfWeek = formatHexData(Hex(mesbuf(102)))
+                RTC.Hour = formatHexData(Hex(mesbuf(103)))
+                RTC.Minute = formatHexData(Hex(mesbuf(104)))
+                RTC.Second = formatHexData(Hex(mesbuf(105)))
 
                 alarmString = ""
                 If chooseDevice = "547" Then
@@ -163,12 +163,13 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Lets the window's events, and so the serial timers, run until the transfer that was just
-    ''' started has ended (downloadSta back to 0) or DOWNLOAD_TIME_LIMIT seconds have passed.
+    ''' started has ended (downloadSta back to 0, or its last part in: during an incoming alarm call
+    ''' downloadSta stays set) or DOWNLOAD_TIME_LIMIT seconds have passed.
     ''' </summary>
     Public Sub waitUntilDownloadComplete()
         Dim started As Date = Now
 
-        Do While downloadSta <> 0 And Now < started.AddSeconds(DOWNLOAD_TIME_LIMIT)
+        Do While downloadSta <> 0 And partNo < endPart And Now < started.AddSeconds(DOWNLOAD_TIME_LIMIT)
             Application.DoEvents()
             System.Threading.Thread.Sleep(10)
         Loop

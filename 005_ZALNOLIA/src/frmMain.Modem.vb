@@ -132,7 +132,9 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub tmrInternetModem_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrInternetModem.Tick
         Try
-            If ringDetected = True Or modemAcildi = True Or tmrReceiveSendModem.Enabled = True Or _
+            ' comAcildi marks a live link; modemAcildi is not used here, as a read still running
+            ' from an earlier call sets it again after the hang-up.
+            If ringDetected = True Or comAcildi = True Or tmrReceiveSendModem.Enabled = True Or _
                tmrCallModems.Enabled = True Or tmrReceiveAlarmModem.Enabled = True Then
                 Exit Sub
             End If

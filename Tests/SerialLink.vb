@@ -1,0 +1,106 @@
+''' <summary>
+''' A serial link for the tests: a socat pseudo-terminal pair whose one end is linked as a COM port
+''' in the program's folder, where the program opens it, while the test plays the controller or
+''' modem on the other end.
+''' </summary>
+Public Class SerialLink
+    Implements IDisposable
+
+    Public ReadOnly PortName As String
+    Private ReadOnly socat As Process
+    Private ReadOnly device As FileStream
+    Private ReadOnly received As New List(Of Byte)
+    Private ReadOnly reader As Threading.Thread
+
+    Public Sub New(ByVal number As Integer)
+        PortName = "COM" & number
+        Dim here As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim far As String = Path.Combine(here, "DEV" & number)
+        File.Delete(Path.Combine(here, PortName))
+        File.Delete(far)
+        socat = Process.Start(New ProcessStartInfo("socat", String.Format("pty,raw,echo=0,link={0} pty,raw,echo=0,link={1}", Path.Combine(here, PortName), far)) With
+            {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        Threading.Thread.Sleep(500)
+        Try
+            device = New FileStream(far, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+        Catch
+            Dispose()
+            Throw
+        End Try
+        reader = New Threading.Thread(Sub()
+                                          Dim buffer(255) As Byte
+                                          Try
+                                              Do
+                                                  Dim count As Integer = device.Read(buffer, 0, buffer.Length)
+                                                  If count <= 0 Then Exit Do
+                                                  SyncLock received
+                                                      received.AddRange(buffer.Take(count))
+                                                  End SyncLock
+                                              Loop
+                                          Catch ex As Exception
+                                          End Try
+                                      End Sub) With {.IsBackground = True}
+        reader.Start()
+    End Sub
+
+    ''' <summary>Lets the window's timers run until condition holds or seconds pass.</summary>
+    Public Shared Function WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 10) As Boolean
+        Dim limit As Date = Now.AddSeconds(seconds)
+        Do Until condition()
+            If Now > limit Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
+
+    ''' <summary>The next request frame the program sent (AA LEN CODE payload CS), or Nothing.</summary>
+    Public Function ReadFrame(Optional ByVal seconds As Integer = 10) As Byte()
+        Dim frame As Byte() = Nothing
+        WaitFor(Function()
+                    SyncLock received
+                        Dim start As Integer = received.IndexOf(170)
+                        If start >= 0 Then received.RemoveRange(0, start)
+                        If received.Count >= 2 AndAlso received.Count >= received(1) + 4 Then
+                            frame = received.Take(received(1) + 4).ToArray()
+                            received.RemoveRange(0, frame.Length)
+                        End If
+                    End SyncLock
+                    Return frame IsNot Nothing
+                End Function, seconds)
+        Return frame
+    End Function
+
+    ''' <summary>The text the program sent since the last call.</summary>
+    Public Function ReadText() As String
+        SyncLock received
+            Dim text As String = System.Text.Encoding.ASCII.GetString(received.ToArray())
+            received.Clear()
+            Return text
+        End SyncLock
+    End Function
+
+    ''' <summary>Sends a frame as the controller does: AA, LEN, CODE, payload, sum of them all.</summary>
+    Public Sub SendFrame(ByVal code As Byte, ByVal payload As Byte())
+        Dim frame As New List(Of Byte) From {170, CByte(payload.Length), code}
+        frame.AddRange(payload)
+        frame.Add(CByte(frame.Sum(Function(b) CInt(b)) Mod 256))
+        Send(frame.ToArray())
+    End Sub
+
+    Public Sub Send(ByVal data As Byte())
+        device.Write(data, 0, data.Length)
+        device.Flush()
+    End Sub
+
+    Public Sub Send(ByVal text As String)
+        Send(System.Text.Encoding.ASCII.GetBytes(text))
+    End Sub
+
+    ''' <summary>Ends socat with a plain kill, so it removes its links.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Process.Start("kill", socat.Id.ToString()).WaitForExit()
+        socat.WaitForExit()
+        If device IsNot Nothing Then device.Dispose()
+    End Sub
+End Class
