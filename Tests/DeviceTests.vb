@@ -22,29 +22,10 @@ Public Class DeviceTests
         Return payload
     End Function
 
-    Private Shared Function Connect(ByVal link As SerialLink) As frmMain
-        Dim form As frmMain = MainWindow()
-        chooseDevice = "527"
-        form.btnLocal.Checked = True
-        form.btnConnect.Enabled = True
-        tempItemDataPort = New Mylist(link.PortName, 0)
-        form.btnConnect.PerformClick()
-        Return form
-    End Function
-
-    ''' <summary>Closes the port as Disconnect does, without the exit that follows it in Local mode.</summary>
-    Private Shared Sub CloseLink(ByVal form As frmMain)
-        form.tmrRecieveData.Enabled = False
-        form.tmrRS232.Enabled = False
-        isDeviceConnected = False
-        form.SerialPortOne.Close()
-        form.btnConnect.Enabled = True
-    End Sub
-
     <Fact>
     Public Sub ConnectedTheMeasurementsArriveInTheVariables()
         Using link As New SerialLink(41)
-            Dim form As frmMain = Connect(link)
+            Dim form As frmMain = link.ConnectLocally("527")
             Try
                 Assert.True(form.SerialPortOne.IsOpen)
                 Assert.EndsWith(": " & link.PortName, form.sbpComNo.Text)
@@ -61,7 +42,7 @@ Public Class DeviceTests
                 Assert.True(SerialLink.WaitFor(Function() batteryVoltage = 12.8))
                 Assert.Equal("", alarmString)
             Finally
-                CloseLink(form)
+                SerialLink.CloseLocally(form)
             End Try
         End Using
         Dim log As String = File.ReadAllText("J89W01.LOG")
@@ -88,7 +69,7 @@ Public Class DeviceTests
     <Fact>
     Public Sub AWrongDeviceClockIsSetAndTheCountersAreRead()
         Using link As New SerialLink(42)
-            Dim form As frmMain = Connect(link)
+            Dim form As frmMain = link.ConnectLocally("527")
             Try
                 autoAdjust = True
                 link.SendFrame(1, Measurements(Now.AddHours(-2), 126, 0))
@@ -116,7 +97,7 @@ Public Class DeviceTests
                 Assert.Equal(248, TEMP_MAX_RUNTIM)
             Finally
                 autoAdjust = False
-                CloseLink(form)
+                SerialLink.CloseLocally(form)
             End Try
         End Using
     End Sub

@@ -54,22 +54,73 @@ Public Class SerialLink
         Return True
     End Function
 
-    ''' <summary>The next request frame the program sent (AA LEN CODE payload CS), or Nothing.</summary>
+    ''' <summary>Connects the main window to this link in Local mode, as Local and Connect do.</summary>
+    Public Function ConnectLocally(ByVal model As String) As frmMain
+        Dim form As frmMain = MainWindow()
+        chooseDevice = model
+        form.btnLocal.Checked = True
+        form.btnConnect.Enabled = True
+        tempItemDataPort = New Mylist(PortName, 0)
+        form.btnConnect.PerformClick()
+        Return form
+    End Function
+
+    ''' <summary>Closes the port as Disconnect does, without the exit that follows it in Local mode.</summary>
+    Public Shared Sub CloseLocally(ByVal form As frmMain)
+        form.tmrRecieveData.Enabled = False
+        form.tmrRS232.Enabled = False
+        isDeviceConnected = False
+        form.SerialPortOne.Close()
+        form.btnConnect.Enabled = True
+    End Sub
+
+    ''' <summary>Takes the next complete frame (AA LEN CODE payload CS) received, or Nothing.</summary>
+    Private Function TakeFrame() As Byte()
+        SyncLock received
+            Dim start As Integer = received.IndexOf(170)
+            If start < 0 Then received.Clear() Else received.RemoveRange(0, start)
+            If received.Count < 2 OrElse received.Count < received(1) + 4 Then Return Nothing
+            Dim frame As Byte() = received.Take(received(1) + 4).ToArray()
+            received.RemoveRange(0, frame.Length)
+            Return frame
+        End SyncLock
+    End Function
+
+    ''' <summary>The next request frame the program sent, or Nothing.</summary>
     Public Function ReadFrame(Optional ByVal seconds As Integer = 10) As Byte()
         Dim frame As Byte() = Nothing
         WaitFor(Function()
-                    SyncLock received
-                        Dim start As Integer = received.IndexOf(170)
-                        If start >= 0 Then received.RemoveRange(0, start)
-                        If received.Count >= 2 AndAlso received.Count >= received(1) + 4 Then
-                            frame = received.Take(received(1) + 4).ToArray()
-                            received.RemoveRange(0, frame.Length)
-                        End If
-                    End SyncLock
+                    frame = TakeFrame()
                     Return frame IsNot Nothing
                 End Function, seconds)
         Return frame
     End Function
+
+    ''' <summary>
+    ''' Plays the controller on a thread of its own while the window waits on a transfer: a read of
+    ''' part P is answered with image bytes 8P to 8P+7, a write is stored into the image.
+    ''' </summary>
+    Public Sub ServeImage(ByVal image As Byte())
+        Dim server As New Threading.Thread(Sub()
+                                               Try
+                                               Do While device.CanRead
+                                                   Dim frame As Byte() = TakeFrame()
+                                                   If frame Is Nothing Then
+                                                       Threading.Thread.Sleep(10)
+                                                   ElseIf frame(3) * 8 + 8 > image.Length Then
+                                                       SendFrame(3, {frame(3)})
+                                                   ElseIf frame(2) = 2 Then
+                                                       SendFrame(2, {frame(3)}.Concat(image.Skip(frame(3) * 8).Take(8)).ToArray())
+                                                   Else
+                                                       Array.Copy(frame, 4, image, frame(3) * 8, 8)
+                                                       SendFrame(3, {frame(3)})
+                                                   End If
+                                               Loop
+                                               Catch ' the link was closed
+                                               End Try
+                                           End Sub) With {.IsBackground = True}
+        server.Start()
+    End Sub
 
     ''' <summary>The text the program sent since the last call.</summary>
     Public Function ReadText() As String

@@ -132,7 +132,8 @@ def make_image(model, site_id=None):
     for n, kind in enumerate((128, 129, 7, 26)):
         img[56 + 5 * n:61 + 5 * n] = journal_record(base + datetime.timedelta(days=3 * n, hours=n), kind)
     sensors = ((10, 0), (40, 20), (80, 40), (120, 60), (160, 80), (184, 100),     # oil: ohm, 0.1 bar
-               (1800, 20), (700, 40), (320, 60), (160, 80), (90, 100), (50, 120))  # temperature: ohm, C
+               (50, 120), (90, 100), (160, 80), (320, 60), (700, 40), (1800, 20))  # temperature: ohm, C
+    # (each table in rising resistance, the order the program stores it in)
     for n, (ohm, value) in enumerate(sensors):
         img[130 + 4 * n:134 + 4 * n] = ohm.to_bytes(2, "little") + value.to_bytes(2, "little")
     img[186:204] = bytes(range(18))           # relay functions

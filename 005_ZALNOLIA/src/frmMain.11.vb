@@ -170,7 +170,7 @@ Partial Public Class frmMain
         Dim modemAyarlari As System.Data.DataSet
         Dim txtScript As String
 
-        If frmSettings.chkAudibleWarning.Checked Then
+        If mainSettings.chkAudibleWarning.Checked Then
             Select Case receiveModemTimeOut Mod 2
                 Case 0
                     txtStatus.BackColor = Color.Red

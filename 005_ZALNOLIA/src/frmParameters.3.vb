@@ -65,9 +65,9 @@ Partial Public Class frmParameters
             ' The last part after splitting on backslashes is the bare file name shown on the main
             ' form's write button.
             newFile = filename.Split("\"c)
-            frmMain.btnWritetoDevice.Text = "Write " & vbCrLf
-            frmMain.btnWritetoDevice.Text &= "'" & newFile(newFile.Length - 1) & "'" & vbCrLf
-            frmMain.btnWritetoDevice.Text &= "  parameters to device"
+            mainForm.btnWritetoDevice.Text = "Write " & vbCrLf
+            mainForm.btnWritetoDevice.Text &= "'" & newFile(newFile.Length - 1) & "'" & vbCrLf
+            mainForm.btnWritetoDevice.Text &= "  parameters to device"
             checkPassword()
             ' Writing to and reading from the unit are offered only while a unit is connected.
             If isDeviceConnected = True Then
@@ -107,9 +107,9 @@ Partial Public Class frmParameters
         MenuItem6.Enabled = True 'restore values to the screen menu
         MenuItem2.Enabled = False
         checkPassword()
-        frmMain.btnWritetoDevice.Text = "Write back" & vbCrLf
-        frmMain.btnWritetoDevice.Text &= "'read parameters'" & vbCrLf
-        frmMain.btnWritetoDevice.Text &= "to device"
+        mainForm.btnWritetoDevice.Text = "Write back" & vbCrLf
+        mainForm.btnWritetoDevice.Text &= "'read parameters'" & vbCrLf
+        mainForm.btnWritetoDevice.Text &= "to device"
         ' The read menu's final state is decided here by the connection test. When no unit is
         ' connected, the user is warned and the form closes.
         If isDeviceConnected = True Then

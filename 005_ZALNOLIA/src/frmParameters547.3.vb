@@ -73,10 +73,10 @@ Partial Public Class frmParameters547
             End If
 
             strFileParts = selectedFile.Split("\"c)
-            frmMain.btnWritetoDevice.Text = "Write " & vbCr & vbLf
+            mainForm.btnWritetoDevice.Text = "Write " & vbCr & vbLf
             ' The path is split on backslashes, and the last part is the file name alone.
-            frmMain.btnWritetoDevice.Text &= "'" & strFileParts(strFileParts.Length - 1) & "'" & vbCr & vbLf   'extracts only file name from full path
-            frmMain.btnWritetoDevice.Text &= "  parameters to device"
+            mainForm.btnWritetoDevice.Text &= "'" & strFileParts(strFileParts.Length - 1) & "'" & vbCr & vbLf   'extracts only file name from full path
+            mainForm.btnWritetoDevice.Text &= "  parameters to device"
 
 
             ' Every show flag is set before getParameters and initComponents run.
@@ -112,9 +112,9 @@ Partial Public Class frmParameters547
         MenuItem6.Enabled = True
         MenuItem2.Enabled = False
         checkPassword()
-        frmMain.btnWritetoDevice.Text = "Write back" & vbCr & vbLf
-        frmMain.btnWritetoDevice.Text &= "'read parameters'" & vbCr & vbLf
-        frmMain.btnWritetoDevice.Text &= "to device"
+        mainForm.btnWritetoDevice.Text = "Write back" & vbCr & vbLf
+        mainForm.btnWritetoDevice.Text &= "'read parameters'" & vbCr & vbLf
+        mainForm.btnWritetoDevice.Text &= "to device"
         If isDeviceConnected = True Then
             MenuItem2.Enabled = True
             initComponents()

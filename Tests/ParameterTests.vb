@@ -1,0 +1,100 @@
+''' <summary>
+''' Issue 5: the parameter windows read the device's parameters into their tabs, and what is shown
+''' goes back into the same bytes, edited or not.
+''' </summary>
+Public Class ParameterTests
+
+    ''' <summary>The memory image the device stand-in starts with.</summary>
+    Private Shared Function DeviceImage(ByVal model As String) As Byte()
+        Dim stubs As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../stubs"))
+        Dim python As Process = Process.Start(New ProcessStartInfo("python3", String.Format("-c ""import sys; sys.path.insert(0, '{0}'); import device; sys.stdout.buffer.write(device.make_image('{1}'))""", stubs, model)) With
+            {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim image As New MemoryStream
+        python.StandardOutput.BaseStream.CopyTo(image)
+        python.WaitForExit()
+        Return image.ToArray()
+    End Function
+
+    Private Shared Function FirstBox(ByVal window As Form) As TextBox
+        Dim tabs = CType(window.Controls.Find("TabControl1", True)(0), TabControl)
+        Return tabs.TabPages(0).Controls.OfType(Of TextBox)().First(Function(t) t.GetType() Is GetType(TextBox))
+    End Function
+
+    ''' <summary>Bytes the program writes back to a 527 or 547: parts 2 to 4 and 6 to 63.</summary>
+    Private Shared Function Written(ByVal image As Byte()) As Byte()
+        Return image.Skip(16).Take(24).Concat(image.Skip(48).Take(464)).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub A527ReadEditedAndWrittenBackHoldsTheEdit()
+        Dim image As Byte() = DeviceImage("527")
+        Using link As New SerialLink(43)
+            Dim form As frmMain = link.ConnectLocally("527")
+            link.ServeImage(image)
+            Try
+                paramWindow = New frmParameters
+                paramWindow.Show()
+                CallPrivate(paramWindow, "MenuItem2_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(image, eepromBuf527.Take(512).ToArray())
+
+                ' Shown and restored unchanged, the parameters keep their bytes.
+                CallPrivate(paramWindow, "restoreParameters527")
+                Assert.Equal(Written(image), Written(eepromBuf527))
+
+                Dim box As TextBox = FirstBox(paramWindow)
+                Dim edited As String = CStr(CInt(box.Text) + 1)
+                box.Text = edited
+                CallPrivate(paramWindow, "MenuItem5_Click", Nothing, EventArgs.Empty)
+                Assert.True(saveParametersToDevice)
+                Assert.NotEqual(Written(image), Written(eepromBuf527))
+
+                CallPrivate(form, "saveToDevice")
+                Assert.Equal(Written(eepromBuf527), Written(image))
+
+                paramWindow = New frmParameters
+                paramWindow.Show()
+                CallPrivate(paramWindow, "MenuItem2_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(edited, FirstBox(paramWindow).Text)
+                paramWindow.Close()
+            Finally
+                saveParametersToDevice = False
+                SerialLink.CloseLocally(form)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub A547ReadAndSavedKeepsItsBytes()
+        Dim image As Byte() = DeviceImage("547")
+        Using link As New SerialLink(44)
+            Dim form As frmMain = link.ConnectLocally("547")
+            link.ServeImage(image)
+            Try
+                paramWindow547 = New frmParameters547
+                paramWindow547.Show()
+                CallPrivate(paramWindow547, "MenuItem2_Click", Nothing, EventArgs.Empty)
+                Assert.Equal(image, eepromBuf527.Take(512).ToArray())
+                CallPrivate(paramWindow547, "MenuItem6_Click", Nothing, EventArgs.Empty)
+                Assert.True(saveParametersToFile)
+                Assert.Equal(Written(image), Written(eepromBuf527))
+            Finally
+                saveParametersToFile = False
+                SerialLink.CloseLocally(form)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ScaledValuesGoBackToTheStoredIntegerInEitherCulture()
+        Dim saved = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("tr-TR")
+            Assert.Equal(15, CInt(formatDataValueReverse(formatDataValue(15, "x0.1"), "x0.1")))
+            Assert.Equal(7, CInt(formatDataValueReverse("3.5", "x0.5")))
+            Assert.Equal(12, CInt(formatDataValueReverse("120", "x10")))
+            Assert.Equal(42, CInt(formatDataValueReverse("42", "1")))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = saved
+        End Try
+    End Sub
+End Class
