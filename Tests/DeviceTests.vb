@@ -77,6 +77,7 @@ Public Class DeviceTests
 
                 ' Tick 20 of the receive timer reads the counters, parts 3 to 6.
                 TEMP_HOURS_RUN = -1
+                SetTick(form, 19)
                 Assert.NotNull(Serve(link, Function(f) f(3) = 6))
                 Assert.True(SerialLink.WaitFor(Function() form.downloadSta = 0))
                 Assert.True(TEMP_HOURS_RUN > 0)

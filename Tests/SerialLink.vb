@@ -12,7 +12,23 @@ Public Class SerialLink
     Private ReadOnly received As New List(Of Byte)
     Private ReadOnly reader As Threading.Thread
 
+    Private ReadOnly peer As Process
+
+    ''' <summary>A link whose far end is the modem stand-in stubs/modem.py, started with these options.</summary>
+    Public Sub New(ByVal number As Integer, ByVal modemOptions As String)
+        Me.New(number, False)
+        Dim here As String = AppDomain.CurrentDomain.BaseDirectory
+        ' What it prints goes to modem<number>.log, so a run can be read.
+        peer = Process.Start(New ProcessStartInfo("sh", String.Format("-c 'exec python3 -u ""{0}"" --port ""{1}"" {2} > modem{3}.log 2>&1'",
+            Path.GetFullPath(Path.Combine(here, "../../../../stubs/modem.py")), Path.Combine(here, "DEV" & number), modemOptions, number)) With
+            {.UseShellExecute = False, .WorkingDirectory = here})
+    End Sub
+
     Public Sub New(ByVal number As Integer)
+        Me.New(number, True)
+    End Sub
+
+    Private Sub New(ByVal number As Integer, ByVal openFarEnd As Boolean)
         PortName = "COM" & number
         Dim here As String = AppDomain.CurrentDomain.BaseDirectory
         Dim far As String = Path.Combine(here, "DEV" & number)
@@ -21,6 +37,7 @@ Public Class SerialLink
         socat = Process.Start(New ProcessStartInfo("socat", String.Format("pty,raw,echo=0,link={0} pty,raw,echo=0,link={1}", Path.Combine(here, PortName), far)) With
             {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
         Threading.Thread.Sleep(500)
+        If Not openFarEnd Then Return
         Try
             device = New FileStream(far, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
         Catch
@@ -150,6 +167,10 @@ Public Class SerialLink
 
     ''' <summary>Ends socat with a plain kill, so it removes its links.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        If peer IsNot Nothing Then
+            Process.Start("kill", peer.Id.ToString()).WaitForExit()
+            peer.WaitForExit()
+        End If
         Process.Start("kill", socat.Id.ToString()).WaitForExit()
         socat.WaitForExit()
         If device IsNot Nothing Then device.Dispose()
