@@ -12,7 +12,8 @@ run="$root/005_ZALNOLIA/src/bin/Debug/net48"
 cd "$run"
 gcc -shared -fPIC -o "$run/ptyioctl.so" "$root/stubs/ptyioctl.c" -ldl
 pids=()
-trap 'kill "${pids[@]}" 2>/dev/null || true' EXIT
+links=()
+trap 'kill "${pids[@]}" 2>/dev/null || true; rm -f "${links[@]}"' EXIT
 
 # The registry key the Windows installer made.
 reg=/etc/mono/registry/LocalMachine/software/norbetec/dkg307
@@ -40,15 +41,19 @@ fi
 port=$(sed -n 's/^serialport *= *//p' settings.ini | tr -d '\r')
 socat pty,raw,echo=0,link="$run/COM$port" pty,raw,echo=0,link="$run/DEVICE" & pids+=($!)
 for _ in 1 2 3 4 5 6 7 8 9 10; do [ -e "$run/DEVICE" ] && break; sleep 0.2; done
-ln -sf "$(readlink -f "$run/COM$port")" "/dev/ttyUSB$port"
+ln -sf "$(readlink -f "$run/COM$port")" "/dev/ttyUSB$port"; links+=("/dev/ttyUSB$port")
 model=$(sed -n 's/^choosedDevice *= *//p' settings.ini | tr -d '\r' | grep -o '[0-9]\{3\}m\?' | head -1)
 if [ "$mode" = "--modem" ]; then
   # The GSM modem's own link, used when the settings send SMS on a second port (GSMseriBagli=2).
   gsm=$(sed -n 's/^GSMserialport *= *//p' settings.ini | tr -d '\r')
-  socat pty,raw,echo=0,link="$run/COM$gsm" pty,raw,echo=0,link="$run/GSMDEVICE" & pids+=($!)
-  for _ in 1 2 3 4 5 6 7 8 9 10; do [ -e "$run/GSMDEVICE" ] && break; sleep 0.2; done
-  ln -sf "$(readlink -f "$run/COM$gsm")" "/dev/ttyUSB$gsm"
-  python3 -u "$root/stubs/modem.py" --model "${model:-527}" --port "$run/DEVICE" --gsm-port "$run/GSMDEVICE" > "$run/modem.log" 2>&1 & pids+=($!)
+  gsmopt=()
+  if [ "$gsm" != "$port" ]; then
+    socat pty,raw,echo=0,link="$run/COM$gsm" pty,raw,echo=0,link="$run/GSMDEVICE" & pids+=($!)
+    for _ in 1 2 3 4 5 6 7 8 9 10; do [ -e "$run/GSMDEVICE" ] && break; sleep 0.2; done
+    ln -sf "$(readlink -f "$run/COM$gsm")" "/dev/ttyUSB$gsm"; links+=("/dev/ttyUSB$gsm")
+    gsmopt=(--gsm-port "$run/GSMDEVICE")
+  fi
+  python3 -u "$root/stubs/modem.py" --model "${model:-527}" --port "$run/DEVICE" "${gsmopt[@]}" > "$run/modem.log" 2>&1 & pids+=($!)
   echo "modem stand-in: kill -USR1 $! makes an incoming alarm call"
 else
   python3 -u "$root/stubs/device.py" --model "${model:-527}" --port "$run/DEVICE" > "$run/device.log" 2>&1 & pids+=($!)

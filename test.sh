@@ -16,7 +16,11 @@ cd "$root/Tests/bin/Debug/net48"
 cp "$runner"/xunit.* .
 # The serial-line tests link a socat pseudo-terminal as the port; ptyioctl.so lets Mono open it.
 gcc -shared -fPIC -o ptyioctl.so "$root/stubs/ptyioctl.c" -ldl
+# Each test class runs in a process of its own, as each job starts from a fresh start of the program.
 status=0
-MONO_IOMAP=all LD_PRELOAD="$PWD/ptyioctl.so" mono xunit.console.exe ZALNOLIA.Tests.dll -parallel none -noshadow | tee test.log || status=$?
-awk '/Total:/ {gsub(",", ""); for (i = 1; i <= NF; i++) {if ($i == "Total:") t = $(i+1); if ($i == "Failed:") f = $(i+1)}} END {print "tests: " t - f " passed, " f " failed"}' test.log
+: > test.log
+for class in $(grep -l "<Fact>" "$root"/Tests/*.vb | xargs sed -n 's/^Public Class \([A-Za-z]*\).*/\1/p'); do
+  MONO_IOMAP=all LD_PRELOAD="$PWD/ptyioctl.so" mono xunit.console.exe ZALNOLIA.Tests.dll -parallel none -noshadow -class "ZALNOLIA.Tests.$class" 2>&1 | tee -a test.log || status=1
+done
+awk '/Total:/ {gsub(",", ""); for (i = 1; i <= NF; i++) {if ($i == "Total:") t += $(i+1); if ($i == "Failed:") f += $(i+1); if ($i == "Errors:") f += $(i+1)}} END {print "tests: " t - f " passed, " f " failed"}' test.log
 exit $status

@@ -103,6 +103,27 @@ Public Class DeviceTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheStatusPanelsButtonSetsTheRunMode()
+        Using link As New SerialLink(48)
+            Dim form As frmMain = link.ConnectLocally("527")
+            Dim gauges As New frmShowGauges
+            Try
+                gauges.Show()
+                CType(CType(GetControl(gauges, "Status"), evveZa.ctl705Status).ShockwaveFlash1.Controls("flashTest"), Button).PerformClick()
+                Dim frame As Byte() = Nothing
+                Assert.True(SerialLink.WaitFor(Function()
+                                                   frame = link.ReadFrame(1)
+                                                   Return frame IsNot Nothing AndAlso frame(2) = 3 AndAlso frame(3) = 129
+                                               End Function))
+                Assert.Equal(64, frame(4))
+            Finally
+                gauges.Close()
+                SerialLink.CloseLocally(form)
+            End Try
+        End Using
+    End Sub
+
     Private Shared Sub SetTick(ByVal form As frmMain, ByVal tick As Integer)
         GetType(frmMain).GetField("a", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(form, tick)
     End Sub

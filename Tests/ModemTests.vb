@@ -78,3 +78,54 @@ Public Class ModemTests
         Assert.Contains("ATH0", File.ReadAllText("modem45.log"))
     End Sub
 End Class
+
+''' <summary>Issue 8: the daily run, started by the saved schedule, calls each periodic site and records it.</summary>
+Public Class DailyCallTests
+
+    <Fact>
+    Public Sub TheScheduledRunCallsThePeriodicSitesAndMarksThem()
+        Dim day As String = Now.ToString("yyyyMMdd")
+        Using New KeptFiles("BASELIST.xml", "settings.ini")
+            Dim ds As New DataSet
+            ds.ReadXml(Path.Combine(Application.StartupPath, "BASELIST.xml"))
+            ds.Tables(0).Select("tel = '5551001'")(0)("peryodikAra") = "False"
+            ds.Tables(0).Select("tel = '5551002'")(0)("durum") = ""
+            ds.WriteXml(Path.Combine(Application.StartupPath, "BASELIST.xml"))
+            File.Delete(Path.Combine(Application.StartupPath, "reports/OUTGOING/OG" & day & ".xml"))
+
+            Using link As New SerialLink(47, "--model 527")
+                Dim form As frmMain = MainWindow()
+                chooseDevice = "527"
+                form.btnModem.Checked = True
+                tempItemDataPort = New Mylist(link.PortName, 0)
+                form.btnConnect.Enabled = True
+                form.btnConnect.PerformClick()
+                Try
+                    form.chkMainPeryodik.Checked = True
+                    Assert.True(SerialLink.WaitFor(Function()
+                                                       If form.btnKaydet.Enabled Then
+                                                           form.cmbSaat.Text = Now.ToString("HH")
+                                                           form.cmbDakika.Text = Now.ToString("mm")
+                                                           form.btnKaydet.PerformClick()
+                                                       End If
+                                                       Return Not form.btnKaydet.Enabled
+                                                   End Function, 10))
+                    Assert.Equal(Now.ToString("HH:mm"), New IniFile(Application.StartupPath & "\settings.ini").GetString("Settings", "saat", ""))
+                    Assert.True(SerialLink.WaitFor(Function() form.btnKaydet.Enabled, 150))
+                Finally
+                    form.chkMainPeryodik.Checked = False
+                    form.btnDisconnect.Enabled = True
+                    form.btnDisconnect.PerformClick()
+                    SerialLink.CloseLocally(form)
+                    form.btnLocal.Checked = True
+                End Try
+            End Using
+
+            Dim sites As New DataSet
+            sites.ReadXml(Path.Combine(Application.StartupPath, "BASELIST.xml"))
+            Assert.Equal("Normal", sites.Tables(0).Select("tel = '5551002'")(0)("durum"))
+            Assert.Contains("5551002", File.ReadAllText(Path.Combine(Application.StartupPath, "reports/OUTGOING/OG" & day & ".xml")))
+            Assert.DoesNotContain("ATDT5551001", File.ReadAllText("modem47.log"))
+        End Using
+    End Sub
+End Class

@@ -5,6 +5,7 @@ Public Class ReportTests
     Public Sub LoggedValuesComeBackForTheirNameAndDayInOrder()
         Using New KeptFiles("reports/report.txt")
             Dim form As frmMain = MainWindow()
+            form.tmrLogXML.Enabled = False ' only the test's own lines
             gaugeValues.RemoveAll()
             gaugeValues.Item("Battery Voltage") = 12.5
             gaugeValues.Item("Oil Pressure") = 4.2
@@ -31,7 +32,7 @@ Public Class ChartTests
     <Fact>
     Public Sub OkShowsTheDaysValuesOrAsksForAChoice()
         Using New KeptFiles("reports/report.txt")
-            MainWindow()
+            MainWindow().tmrLogXML.Enabled = False ' only the test's own lines
             File.WriteAllText(reportFile, "data_name|data_value|data_date" & vbCrLf & "AV|12.5|" & Now.ToString("yyyyMMdd") & "0815" & vbCrLf &
                                            "AV|13.1|" & Now.ToString("yyyyMMdd") & "0930" & vbCrLf &
                                            "WT|80|" & Now.ToString("yyyyMMdd") & "0930" & vbCrLf)

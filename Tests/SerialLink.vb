@@ -24,6 +24,11 @@ Public Class SerialLink
             {.UseShellExecute = False, .WorkingDirectory = here})
     End Sub
 
+    ''' <summary>Makes the modem stand-in ring with an incoming call.</summary>
+    Public Sub Ring()
+        Process.Start("kill", "-USR1 " & peer.Id).WaitForExit()
+    End Sub
+
     Public Sub New(ByVal number As Integer)
         Me.New(number, True)
     End Sub
@@ -74,6 +79,7 @@ Public Class SerialLink
     ''' <summary>Connects the main window to this link in Local mode, as Local and Connect do.</summary>
     Public Function ConnectLocally(ByVal model As String) As frmMain
         Dim form As frmMain = MainWindow()
+        form.downloadSta = 0 ' no transfer left over from an earlier call, as at a start
         chooseDevice = model
         form.btnLocal.Checked = True
         form.btnConnect.Enabled = True
@@ -82,13 +88,11 @@ Public Class SerialLink
         Return form
     End Function
 
-    ''' <summary>Closes the port as Disconnect does, without the exit that follows it in Local mode.</summary>
+    ''' <summary>Closes the port as Disconnect does (closeConnection), without the exit that follows it in Local mode.</summary>
     Public Shared Sub CloseLocally(ByVal form As frmMain)
-        form.tmrRecieveData.Enabled = False
-        form.tmrRS232.Enabled = False
-        isDeviceConnected = False
-        form.SerialPortOne.Close()
-        form.btnConnect.Enabled = True
+        CallPrivate(form, "closeConnection")
+        ' The program would exit here and start again with the modem group as Init leaves it.
+        form.grpModem.Enabled = networkEnable
     End Sub
 
     ''' <summary>Takes the next complete frame (AA LEN CODE payload CS) received, or Nothing.</summary>

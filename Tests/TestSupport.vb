@@ -35,6 +35,7 @@ Public Module TestSupport
             modFunctions.mainForm = window
             window.Show()
         End If
+        If window.IsDisposed Then Throw New InvalidOperationException("The main window was closed by an earlier test.")
         Return window
     End Function
 
