@@ -7,6 +7,11 @@
 set -euo pipefail
 root="$(cd "$(dirname "$0")" && pwd)"
 mode="${1:-}"
+# What the program and the stand-ins need on this machine (as .ci/run installs it).
+if ! command -v mono socat Xvfb lpadmin xmessage > /dev/null; then
+  apt-get update -qq
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb socat gcc python3 cups printer-driver-cups-pdf x11-utils > /dev/null
+fi
 dotnet build "$root/005_ZALNOLIA/src/ZALNOLIA.vbproj" -nologo -v q
 run="$root/005_ZALNOLIA/src/bin/Debug/net48"
 cd "$run"
