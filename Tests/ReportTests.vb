@@ -24,6 +24,27 @@ Public Class ReportTests
             Assert.True(getReportTXT("Battery Voltage", "19990101").EOF)
         End Using
     End Sub
+    <Fact>
+    Public Sub TheReportFileIsTrimmedBackUnderItsLimit()
+        Using New KeptFiles("reports/report.txt")
+            Dim form As frmMain = MainWindow()
+            form.tmrLogXML.Enabled = False ' only the test's own lines
+            File.WriteAllText(reportFile, "data_name|data_value|data_date" & vbCrLf &
+                String.Concat(Enumerable.Repeat("AV|12.5|" & Now.ToString("yyyyMMddHHmm") & vbCrLf, 400)))
+            gaugeValues.RemoveAll()
+            gaugeValues.Item("AV") = 13.5
+            maxDataSize = 4000
+            Try
+                CallPrivate(form, "tmrLogXML_Elapsed1", Nothing, Nothing)
+            Finally
+                maxDataSize = 1000000
+            End Try
+            Dim lines As String() = File.ReadAllLines(reportFile)
+            Assert.True(New FileInfo(reportFile).Length <= 4000 + 30)
+            Assert.Equal("data_name|data_value|data_date", lines(0))
+            Assert.StartsWith("AV|13.5|", lines.Last())
+        End Using
+    End Sub
 End Class
 
 ''' <summary>Issue 7: the report chart reads the chosen measurement's rows of a day.</summary>

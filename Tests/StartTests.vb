@@ -35,6 +35,23 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub SaveWithAFieldEmptyAsksForItAndStays()
+        Using New KeptFiles("settings.ini")
+            SeedRegistry()
+            Dim before As String = File.ReadAllText(Path.Combine(Application.StartupPath, "settings.ini"))
+            Dim settings As New frmSettings
+            settings.Show()
+            settings.cmbComPort.SelectedIndex = -1
+            Dim messages = MessagesOf(Sub() settings.cmdSave.PerformClick())
+            Assert.Equal(LocRM.GetString("strChoosePorts"), messages.Single().Trim())
+            Assert.False(saveOptions)
+            Assert.False(settings.IsDisposed)
+            Assert.Equal(before, File.ReadAllText(Path.Combine(Application.StartupPath, "settings.ini")))
+            settings.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TheMainWindowOpensWithItsVersionLogAndReportFile()
         Dim form As frmMain = MainWindow()
         Assert.EndsWith("v.2.026", form.Text)
