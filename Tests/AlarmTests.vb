@@ -13,13 +13,8 @@ Public Class AlarmTests
         File.Delete(record)
         File.Delete(sms)
         Using link As New SerialLink(46, "--model 527 --ring-after 4 --call-in SITE-IZMIR-02 --sms-log sms46.log")
-            Dim form As frmMain = MainWindow()
-            chooseDevice = "527"
             useSameGSM = 1
-            form.btnModem.Checked = True
-            tempItemDataPort = New Mylist(link.PortName, 0)
-            form.btnConnect.Enabled = True
-            form.btnConnect.PerformClick()
+            Dim form As frmMain = link.ConnectByModem("527")
             Try
                 Assert.True(SerialLink.WaitFor(Function() File.Exists(record) AndAlso File.Exists(sms) AndAlso
                                                    File.ReadAllText(sms).Contains("5552011") AndAlso Not form.tmrReceiveAlarmModem.Enabled, 120))
@@ -27,10 +22,7 @@ Public Class AlarmTests
                 link.Ring()
                 Assert.True(SerialLink.WaitFor(Function() File.ReadAllText(record).Contains("id=""2""") AndAlso Not form.tmrReceiveAlarmModem.Enabled, 120))
             Finally
-                form.btnDisconnect.Enabled = True
-                form.btnDisconnect.PerformClick()
-                SerialLink.CloseLocally(form)
-                form.btnLocal.Checked = True
+                SerialLink.HangUp(form)
             End Try
 
             Dim text As String = File.ReadAllText(record)

@@ -48,12 +48,7 @@ Public Class ModemTests
     <Fact>
     Public Sub ACallReachesTheSitesControllerAndAnUnknownNumberFails()
         Using link As New SerialLink(45, "--model 527")
-            Dim form As frmMain = MainWindow()
-            chooseDevice = "527"
-            form.btnModem.Checked = True
-            tempItemDataPort = New Mylist(link.PortName, 0)
-            form.btnConnect.Enabled = True
-            form.btnConnect.PerformClick()
+            Dim form As frmMain = link.ConnectByModem("527")
             Try
                 Assert.True(form.SerialPortOne.IsOpen)
                 form.txtMainTel.Text = "5559999"
@@ -69,10 +64,7 @@ Public Class ModemTests
                 Assert.True(SerialLink.WaitFor(Function() networkVoltagePhaseR > 0, 60))
                 Assert.True(isDeviceConnected)
             Finally
-                form.btnDisconnect.Enabled = True
-                form.btnDisconnect.PerformClick()
-                SerialLink.CloseLocally(form)
-                form.btnLocal.Checked = True
+                SerialLink.HangUp(form)
             End Try
         End Using
         Assert.Contains("ATH0", File.ReadAllText("modem45.log"))
@@ -94,12 +86,7 @@ Public Class DailyCallTests
             File.Delete(Path.Combine(Application.StartupPath, "reports/OUTGOING/OG" & day & ".xml"))
 
             Using link As New SerialLink(47, "--model 527")
-                Dim form As frmMain = MainWindow()
-                chooseDevice = "527"
-                form.btnModem.Checked = True
-                tempItemDataPort = New Mylist(link.PortName, 0)
-                form.btnConnect.Enabled = True
-                form.btnConnect.PerformClick()
+                Dim form As frmMain = link.ConnectByModem("527")
                 Try
                     form.chkMainPeryodik.Checked = True
                     Assert.True(SerialLink.WaitFor(Function()
@@ -114,10 +101,7 @@ Public Class DailyCallTests
                     Assert.True(SerialLink.WaitFor(Function() form.btnKaydet.Enabled, 150))
                 Finally
                     form.chkMainPeryodik.Checked = False
-                    form.btnDisconnect.Enabled = True
-                    form.btnDisconnect.PerformClick()
-                    SerialLink.CloseLocally(form)
-                    form.btnLocal.Checked = True
+                    SerialLink.HangUp(form)
                 End Try
             End Using
 

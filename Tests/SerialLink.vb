@@ -78,15 +78,32 @@ Public Class SerialLink
 
     ''' <summary>Connects the main window to this link in Local mode, as Local and Connect do.</summary>
     Public Function ConnectLocally(ByVal model As String) As frmMain
+        Return Connect(model, False)
+    End Function
+
+    ''' <summary>Connects the main window to the modem on this link, as GSM modem and Connect do.</summary>
+    Public Function ConnectByModem(ByVal model As String) As frmMain
+        Return Connect(model, True)
+    End Function
+
+    Private Function Connect(ByVal model As String, ByVal byModem As Boolean) As frmMain
         Dim form As frmMain = MainWindow()
         form.downloadSta = 0 ' no transfer left over from an earlier call, as at a start
         chooseDevice = model
-        form.btnLocal.Checked = True
+        If byModem Then form.btnModem.Checked = True Else form.btnLocal.Checked = True
         form.btnConnect.Enabled = True
         tempItemDataPort = New Mylist(PortName, 0)
         form.btnConnect.PerformClick()
         Return form
     End Function
+
+    ''' <summary>Hangs the modem up with Disconnect, closes the port and goes back to Local.</summary>
+    Public Shared Sub HangUp(ByVal form As frmMain)
+        form.btnDisconnect.Enabled = True
+        form.btnDisconnect.PerformClick()
+        CloseLocally(form)
+        form.btnLocal.Checked = True
+    End Sub
 
     ''' <summary>Closes the port as Disconnect does (closeConnection), without the exit that follows it in Local mode.</summary>
     Public Shared Sub CloseLocally(ByVal form As frmMain)
