@@ -41,8 +41,12 @@ Public Class DeviceTests
                 link.SendFrame(1, Measurements(Now, 128, 0))
                 Assert.True(SerialLink.WaitFor(Function() batteryVoltage = 12.8))
                 Assert.Equal("", alarmString)
+
+                ' Disconnect in Local mode ends the program: the main window closes.
+                form.btnDisconnect.PerformClick()
+                Assert.True(form.IsDisposed)
             Finally
-                SerialLink.CloseLocally(form)
+                If Not form.IsDisposed Then SerialLink.CloseLocally(form)
             End Try
         End Using
         Dim log As String = File.ReadAllText("J89W01.LOG")

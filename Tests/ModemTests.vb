@@ -15,7 +15,7 @@ Public Class ModemTests
             Assert.Equal(2, form.lstNoktalar.Items.Count)
 
             form.lstNoktalar.Items(1).Selected = True
-            CallPrivate(form, "DeğiştirToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            form.DeğiştirToolStripMenuItem.PerformClick()
             Assert.True(form.grpChanges.Visible)
             Assert.Equal("5551002", form.txtTel.Text)
             form.txtSehir.Text = "Harbour"
@@ -23,7 +23,7 @@ Public Class ModemTests
             Assert.Equal("Harbour", Sites().Select("tel = '5551002'")(0)("sehir"))
 
             form.lstNoktalar.Items(0).Selected = True
-            CallPrivate(form, "SilToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            form.SilToolStripMenuItem.PerformClick()
             Assert.Equal(1, Sites().Rows.Count)
             Assert.Equal(1, form.lstNoktalar.Items.Count)
 

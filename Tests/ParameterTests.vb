@@ -34,7 +34,7 @@ Public Class ParameterTests
             Try
                 paramWindow = New frmParameters
                 paramWindow.Show()
-                CallPrivate(paramWindow, "MenuItem2_Click", Nothing, EventArgs.Empty)
+                paramWindow.MenuItem2.PerformClick()
                 Assert.Equal(image, eepromBuf527.Take(512).ToArray())
 
                 ' Shown and restored unchanged, the parameters keep their bytes.
@@ -44,7 +44,7 @@ Public Class ParameterTests
                 Dim box As TextBox = FirstBox(paramWindow)
                 Dim edited As String = CStr(CInt(box.Text) + 1)
                 box.Text = edited
-                CallPrivate(paramWindow, "MenuItem5_Click", Nothing, EventArgs.Empty)
+                paramWindow.MenuItem5.PerformClick()
                 Assert.True(saveParametersToDevice)
                 Assert.NotEqual(Written(image), Written(eepromBuf527))
 
@@ -53,7 +53,7 @@ Public Class ParameterTests
 
                 paramWindow = New frmParameters
                 paramWindow.Show()
-                CallPrivate(paramWindow, "MenuItem2_Click", Nothing, EventArgs.Empty)
+                paramWindow.MenuItem2.PerformClick()
                 Assert.Equal(edited, FirstBox(paramWindow).Text)
                 paramWindow.Close()
             Finally
@@ -72,9 +72,9 @@ Public Class ParameterTests
             Try
                 paramWindow547 = New frmParameters547
                 paramWindow547.Show()
-                CallPrivate(paramWindow547, "MenuItem2_Click", Nothing, EventArgs.Empty)
+                paramWindow547.MenuItem2.PerformClick()
                 Assert.Equal(image, eepromBuf527.Take(512).ToArray())
-                CallPrivate(paramWindow547, "MenuItem6_Click", Nothing, EventArgs.Empty)
+                paramWindow547.MenuItem6.PerformClick()
                 Assert.True(saveParametersToFile)
                 Assert.Equal(Written(image), Written(eepromBuf527))
             Finally

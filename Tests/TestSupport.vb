@@ -24,10 +24,10 @@ Public Module TestSupport
 
     ''' <summary>
     ''' The main window after its Load (Init), as the program shows it. The program makes one, which
-    ''' holds the log file open, so the tests share it.
+    ''' holds the log file open until it closes, so the tests share it; a new one follows a closed one.
     ''' </summary>
     Public Function MainWindow() As frmMain
-        If window Is Nothing Then
+        If window Is Nothing OrElse window.IsDisposed Then
             SeedRegistry()
             Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
             modFunctions.saveOptions = True
@@ -35,7 +35,6 @@ Public Module TestSupport
             modFunctions.mainForm = window
             window.Show()
         End If
-        If window.IsDisposed Then Throw New InvalidOperationException("The main window was closed by an earlier test.")
         Return window
     End Function
 

@@ -526,8 +526,8 @@ Partial Public Class frmMain
             ' In local mode disconnecting ends the application, with saveOptions cleared first.
             If btnLocal.Checked = True Then
                 saveOptions = False
-                Application.Exit()
                 Me.Close()
+                Application.Exit()
             End If
         Else
             ' Hayes escape: "+++" needs a guard time of silence before the modem accepts a command
