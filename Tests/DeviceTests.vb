@@ -41,6 +41,12 @@ Public Class DeviceTests
                 link.SendFrame(1, Measurements(Now, 128, 0))
                 Assert.True(SerialLink.WaitFor(Function() batteryVoltage = 12.8))
                 Assert.Equal("", alarmString)
+                ' WARNING2 bits 3 and 5: a start failure and an overload.
+                Dim warning As Byte() = Measurements(Now, 129, 0)
+                warning(91) = 40
+                link.SendFrame(1, warning)
+                Assert.True(SerialLink.WaitFor(Function() batteryVoltage = 12.9))
+                Assert.Equal(" WARNING: FAIL TO START, WARNING: OVERLOAD,", alarmString)
 
                 ' Disconnect in Local mode ends the program: the main window closes.
                 form.btnDisconnect.PerformClick()

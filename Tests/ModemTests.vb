@@ -99,6 +99,11 @@ Public Class DailyCallTests
                                                    End Function, 10))
                     Assert.Equal(Now.ToString("HH:mm"), New IniFile(Application.StartupPath & "\settings.ini").GetString("Settings", "saat", ""))
                     Assert.True(SerialLink.WaitFor(Function() form.btnKaydet.Enabled, 150))
+
+                    ' Stop between two calls ends the run.
+                    form.btnDailyCall.PerformClick()
+                    form.btnDailyStop.PerformClick()
+                    Assert.False(form.tmrCallModems.Enabled)
                 Finally
                     form.chkMainPeryodik.Checked = False
                     SerialLink.HangUp(form)

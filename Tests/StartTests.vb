@@ -12,16 +12,16 @@ Public Class StartTests
             settings.Show()
             settings.cmbComPort.SelectedIndex = 0
             settings.cmbGSMport.SelectedIndex = 0
-            settings.cmbDevice.SelectedItem = "547"
+            settings.cmbDevice.SelectedItem = "307m"
             settings.cmbLanguages.SelectedIndex = 0
             settings.cmdSave.PerformClick()
 
             Assert.True(saveOptions)
-            Assert.Equal("547", chooseDevice)
+            Assert.Equal("307m", chooseDevice)
             Dim ini As New IniFile(Application.StartupPath & "\settings.ini")
             Assert.Equal("7", ini.GetString("Settings", "serialport", ""))
             Assert.Equal("8", ini.GetString("Settings", "GSMserialport", ""))
-            Assert.Equal("547", ini.GetString("Settings", "choosedDevice", ""))
+            Assert.Equal("307m", ini.GetString("Settings", "choosedDevice", ""))
             Assert.Equal("tr", ini.GetString("Settings", "language", ""))
             Using key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\NORBETEC\DKG307")
                 Assert.True(CBool(key.GetValue("l_tr")))

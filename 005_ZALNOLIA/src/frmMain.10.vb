@@ -102,6 +102,9 @@ Partial Public Class frmMain
                 networkVoltagePhaseR = "0"
                 networkVoltagePhaseS = "0"
                 networkVoltagePhaseT = "0"
+                generatorVoltagePhaseU = "0"
+                generatorVoltagePhaseV = "0"
+                generatorVoltagePhaseW = "0"
                 batteryVoltage = "0"
 
                 ' Each pass reloads BASELIST.xml, so status changes written for earlier rows are
@@ -198,9 +201,9 @@ Partial Public Class frmMain
                                     End If
 
                                     peryodikCount = peryodikCount + 1
-                                    ' Leaves the counter at 2, so if this tick later dials,
-                                    ' counting toward 12 and 14 starts from 2 instead of 3.
-                                    callModemsTimeOut = 2
+                                    ' Keeps the counter at 3, so when this tick dials the next
+                                    ' site, counting toward 12 and 14 goes on from this dial.
+                                    callModemsTimeOut = 3
                                     dsBaseList.Clear()
                                     dsBaseList = Nothing
                                     Continue Do
@@ -342,7 +345,7 @@ Partial Public Class frmMain
                         End If
 
                         peryodikCount = peryodikCount + 1
-                        callModemsTimeOut = 2
+                        callModemsTimeOut = 3
                         dsBaseList.Clear()
                         dsBaseList = Nothing
                         Continue Do
@@ -805,6 +808,13 @@ Partial Public Class frmMain
                 modemSayaciMantiksal = False
                 modemAcildi = False
                 comAcildi = False
+
+                ' Between two calls of a daily run no line is up, but the run itself is ended too.
+                tmrCallModems.Stop()
+                tmrCallModems.Enabled = False
+                tmrCallModemShouldCont = False
+                peryodikCount = 0
+                callModemsTimeOut = 0
 
                 If btnModem.Checked = True Or btnGPRS.Checked = True Or btnLandMod.Checked = True Then
 

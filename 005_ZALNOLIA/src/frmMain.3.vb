@@ -101,7 +101,7 @@ Partial Public Class frmMain
         Dim k As RegistryKey
 
         'registry dil seçiyor 
-        k = Registry.LocalMachine.OpenSubKey("SOFTWARE\NORBETEC\DKG307", True)
+        k = Registry.LocalMachine.OpenSubKey("SOFTWARE\NORBETEC\DKG307")
         ' The three language flags are read in the order tr, en, de, and each one that is set
         ' overwrites UICulture and reg_language, so when several are set the last of them wins.
         Dim v As Boolean = CBool(k.GetValue("l_tr", 0))
@@ -114,7 +114,7 @@ Partial Public Class frmMain
         End If
 
         'registry dil seçiyor 
-        k = Registry.LocalMachine.OpenSubKey("SOFTWARE\NORBETEC\DKG307", True)
+        k = Registry.LocalMachine.OpenSubKey("SOFTWARE\NORBETEC\DKG307")
         Dim l As Boolean = CBool(k.GetValue("l_en", 0))
 
         If l Then
@@ -124,7 +124,7 @@ Partial Public Class frmMain
         End If
 
         'registry dil seçiyor 
-        k = Registry.LocalMachine.OpenSubKey("SOFTWARE\NORBETEC\DKG307", True)
+        k = Registry.LocalMachine.OpenSubKey("SOFTWARE\NORBETEC\DKG307")
         Dim m As Boolean = CBool(k.GetValue("l_de", 0))
 
         If m Then

@@ -385,7 +385,7 @@ Partial Public Class frmMain
 
     Private Sub Log(ByVal data As String, ByVal lineFeed As Boolean)
         sLog.BaseStream.Seek(0, SeekOrigin.End)
-        sLog.WriteLine(vbCrLf)
+        sLog.WriteLine(data)
         sLog.Flush()
     End Sub
 
@@ -476,8 +476,8 @@ Partial Public Class frmMain
             Dim htmlUpdateControl As Boolean
             ' OpenSubKey returns Nothing when the key is missing, and the next GetValue then
             ' throws. The Catch returns early, so grpModem and tmrInternetModem are left as they
-            ' were. Opening the key for writing also needs write rights under HKEY_LOCAL_MACHINE.
-            regKeyRead = Registry.LocalMachine.OpenSubKey("SOFTWARE\NORBETEC\DKG307", True)
+            ' were. The key is only read, so it is opened read-only.
+            regKeyRead = Registry.LocalMachine.OpenSubKey("SOFTWARE\NORBETEC\DKG307")
             'First value name is "s_con" and current value is assigned to htmlUpdateControl 
             htmlUpdateControl = regKeyRead.GetValue("s_con", 0)
             'Second value name is "s_upd" and current value is assigned to lastupdate 
@@ -767,7 +767,8 @@ Partial Public Class frmMain
     Public Function instantTmr() As Long
         ' Milliseconds since midnight, e.g. 01:02:03.004 gives 3,723,004. The value drops back to
         ' 0 at midnight, so an interval spanning midnight comes out negative.
-        Return Now.Millisecond + Now.Second * 1000 + Now.Minute * 60000 + Now.Hour * 3600000
+        Dim t As Date = Now
+        Return t.Millisecond + t.Second * 1000 + t.Minute * 60000 + t.Hour * 3600000
     End Function
 
     Public Function SHR(ByVal lValue As Long, ByVal iBitCount As Integer) As Long

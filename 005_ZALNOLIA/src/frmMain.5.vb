@@ -326,6 +326,7 @@ Partial Public Class frmMain
             ' Only the first line of the reply is used. An empty reply becomes "0", so no newer
             ' version is reported.
             resultStr = webReader.ReadLine
+            webReader.Close()
 
             If resultStr = "" Then
                 resultStr = "0"
@@ -343,6 +344,7 @@ Partial Public Class frmMain
 
     Private Sub NotifyIconMessage(ByVal message As String, ByVal [type] As notifyMessage)
 
+        If NotifyIcon1.Icon IsNot Nothing Then NotifyIcon1.Icon.Dispose()
         Select Case [type]
 
             Case notifyMessage.warning

@@ -163,8 +163,8 @@ Partial Public Class frmMain
 
             If a = 20 Then
                 If isDeviceConnected = True And downloadSta <> 2 Then
-                    If registiringNetworkOnce = False Then
-                        If GaugeAcik = False Then
+                    If GaugeAcik = False Then
+                        If registiringNetworkOnce = False Then
                             txtStatus.Text = LocRM.GetString("strNetwork")
                         Else
                             If registiringNetworkOnce = True Then txtStatus.Text = LocRM.GetString("strNetworkInfExchange")
@@ -175,8 +175,8 @@ Partial Public Class frmMain
             End If
             If a = 750 Then
                 If isDeviceConnected = True And downloadSta <> 2 Then
-                    If registiringNetworkOnce = False Then
-                        If GaugeAcik = False Then
+                    If GaugeAcik = False Then
+                        If registiringNetworkOnce = False Then
                             txtStatus.Text = LocRM.GetString("strNetwork")
                         Else
                             If registiringNetworkOnce = True Then txtStatus.Text = LocRM.GetString("strNetworkInfExchange")

@@ -65,6 +65,7 @@ Partial Public Class frmMain
                         End If
                     End If
                 End While
+                reader.Close()
             Else
 
                 MsgBox(LocRM.GetString("errWebIpError"))
@@ -262,7 +263,7 @@ Partial Public Class frmMain
                 Dim response As System.Net.WebResponse = request.GetResponse()
 
                 Dim dataStream As IO.Stream = response.GetResponseStream()
-
+                response.Close()
 
             Else
 
@@ -343,6 +344,7 @@ Partial Public Class frmMain
                     End If
 
                 End While
+                reader.Close()
 
             Else
 
@@ -661,6 +663,7 @@ Retry:
 
 
             saveFileName = ""
+            sayac = 0
 
             Return True
 

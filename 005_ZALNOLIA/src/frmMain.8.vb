@@ -257,9 +257,9 @@ Partial Public Class frmMain
             ' Columns are paired by position, not by name. Local values fill the indexes both
             ' files have, then the new file adds its extra columns. Example: local 40 columns
             ' (UBound 39), new 45 (UBound 44): indexes 0–39 come from the local file and 40–44
-            ' from the new one. If the new file has no more columns than the local one, the list
-            ' stays empty.
-            If UBound(params) > UBound(paramLocTemp) Then
+            ' from the new one. With as many columns in both, all values are the local ones. If
+            ' the new file has fewer columns than the local one, the list stays empty.
+            If UBound(params) >= UBound(paramLocTemp) Then
 
                 For counter = LBound(params) To UBound(paramLocTemp)
                     If finalStringOfNewParameters <> "" Then
@@ -422,7 +422,7 @@ Partial Public Class frmMain
                         row("version") = Replace(swVersion2, ",", ".")
                     Next
                     ds.AcceptChanges()
-                    ds.WriteXml("J33Y01A.xml")
+                    ds.WriteXml(Application.StartupPath & "\J33Y01A.xml")
                 End If
                 ds.Clear()
                 ds = Nothing

@@ -128,7 +128,7 @@ Partial Public Class frmMain
     ''' an empty seventh. Both must keep that count so that an index taken for one language is valid
     ''' for the other.
     ''' </summary>
-    Public Const internalalarm527_WARN_en As String = "LOW OIL PRESS.,HIGH TEMP.,FREQUENCY FAIL,FAIL TO STOP,CHARGE FAIL,LOW BATT VOLT.,,HIGH BATT VOLT.,SERVICE REQUEST, ECU WARNING"
+    Public Const internalalarm527_WARN_en As String = "LOW OIL PRESS.,HIGH TEMP.,FREQUENCY FAIL,FAIL TO START,CHARGE FAIL,OVERLOAD,,HIGH BATT VOLT.,SERVICE REQUEST, ECU WARNING"
     ''' <summary>
     ''' The stop lists split into nine entries in each language, one fewer than the warning lists.
     ''' An index valid for warnings, such as 9, falls outside these.

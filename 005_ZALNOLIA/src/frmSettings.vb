@@ -76,11 +76,11 @@ Public Class frmSettings
             If cmbDevice.Text.Contains("317") Then
                 chooseDevice = "317"
             End If
-            ' The checks run in order and a later match overrides an earlier one. "317m" also
-            ' contains "317", so its check must stay after the "317" check. Contains is
+            ' The checks run in order and a later match overrides an earlier one. "307m" also
+            ' contains "307", so its check must stay after the "307" check. Contains is
             ' case-sensitive.
-            If cmbDevice.Text.Contains("317m") Then
-                chooseDevice = "317m"
+            If cmbDevice.Text.Contains("307m") Then
+                chooseDevice = "307m"
             End If
             If cmbDevice.Text.Contains("507") Then
                 chooseDevice = "507"
@@ -179,7 +179,7 @@ Public Class frmSettings
             ' This is reached only when every step above succeeds.
             saveOptions = True
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
 
