@@ -400,7 +400,9 @@ Imports VB = Microsoft.VisualBasic
 
             '*****************************************************
             'colons 1
+            Dim oldFont As System.Drawing.Font = lblColon1.Font
             lblColon1.Font = New System.Drawing.Font("Arial", (CDbl(digitWidth * 3)), System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(162, Byte))
+            If lblColon1.Font IsNot oldFont Then oldFont.Dispose()
             lblColon1.Left = line2(2).Left
             ' Centres the dot vertically. Option Strict Off lets the Double result be assigned to
             ' Top.
@@ -499,7 +501,9 @@ Imports VB = Microsoft.VisualBasic
             line4(6).Height = lineWidth
 
             'colons 2
+            oldFont = lblColon2.Font
             lblColon2.Font = New System.Drawing.Font("Arial", (CDbl(digitWidth * 3)), System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(162, Byte))
+            If lblColon2.Font IsNot oldFont Then oldFont.Dispose()
             lblColon2.Left = line4(2).Left
             lblColon2.Top = (Me.Height - lblColon2.Height) / 2
             ' Same as the first dot: kept behind the fourth digit's segments it overlaps.

@@ -42,6 +42,7 @@ Public Class frmGaugeSelect
         ' The form waits here until the settings dialog closes.
         Dim frm As New frmGaugeSettings
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     ''' <summary>
     ''' Ticks each gauge's check box as its entry in J33Y01A.xml is selected.

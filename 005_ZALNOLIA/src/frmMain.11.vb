@@ -487,7 +487,9 @@ over:
             End If
 
         Catch ex As Exception
-
+            ' A step that fails goes on to the last step, which hangs up and ends the call.
+            ilerlePointer = receiveModemTimeOut
+            stepstate = 5
         End Try
 
     End Sub

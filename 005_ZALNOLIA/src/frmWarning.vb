@@ -6,10 +6,8 @@ Public Class frmWarning
         ' Values go in unencoded, so none may contain & or spaces.
         Me.iexpWarning.Navigate("http://" & webServer & "?operation=versionHistory&version=" & swVersion & "&language=" & language & "&type=2")
 
-        ' Assumes the working area starts at 0,0; 1040 - 200 + 1 = 841 drops the form one pixel
-        ' below the bottom edge.
-        Top = (Screen.PrimaryScreen.WorkingArea.Height - Height) + 1
-        Left = Screen.PrimaryScreen.WorkingArea.Width - Width
+        Top = Screen.PrimaryScreen.WorkingArea.Bottom - Height
+        Left = Screen.PrimaryScreen.WorkingArea.Right - Width
 
     End Sub
 

@@ -233,15 +233,15 @@ Module modFunctions
     End Structure
 
     'hex to desimal
-    Public Function HexToDec(ByVal hexVal As Double) As Long
+    Public Function HexToDec(ByVal hexVal As String) As Long
         Dim decVal As Long
         decVal = CLng("&H" & hexVal)
         HexToDec = decVal
     End Function
 
     'desimal to hex
-    Public Function DecToHex(ByVal decVal As Integer) As Double
-        Dim hexVal As Double
+    Public Function DecToHex(ByVal decVal As Integer) As String
+        Dim hexVal As String
         hexVal = Hex(CLng(decVal))
         DecToHex = hexVal
     End Function
@@ -293,7 +293,7 @@ Module modFunctions
     End Function
 
     'synchroscope angle hesaplamak için gerekli işlem
-    Public Function CWordSync(ByVal lowByte As Byte, ByVal highByte As Byte) As Byte
+    Public Function CWordSync(ByVal lowByte As Byte, ByVal highByte As Byte) As Integer
         CWordSync = lowByte
         If highByte = 128 Then
             CWordSync = CWordSync * -1
@@ -308,9 +308,10 @@ Module modFunctions
 
     'gelen iki wordu birleştirip double tipinde tek veri (dword) oluşturur.
     Public Function CDouble(ByVal loWord As Integer, ByVal hiWord As Integer) As Long
-        hiWord = ("0000" & Hex(hiWord)).Substring(("0000" & Hex(hiWord)).Length - 4, 4)
-        loWord = ("0000" & Hex(loWord)).Substring(("0000" & Hex(loWord)).Length - 4, 4)
-        CDouble = CLng("&H" & hiWord & loWord)
+        Dim hiHex, loHex As String
+        hiHex = ("0000" & Hex(hiWord)).Substring(("0000" & Hex(hiWord)).Length - 4, 4)
+        loHex = ("0000" & Hex(loWord)).Substring(("0000" & Hex(loWord)).Length - 4, 4)
+        CDouble = CLng("&H" & hiHex & loHex)
     End Function
 
     'cBIN methodu sonucuna 8bit uzunluk ve soldan zero-filling yapar
@@ -769,17 +770,19 @@ ErrMsg1:
         cmd.CommandText = "SELECT * FROM tbl_data WHERE data_name = '" & Replace(data_name, "'", "''") & "' AND LEFT(data_date,8) = '" & Replace(data_date, "'", "''") & "' ORDER BY data_date ASC"
         cmd.CommandType = ADODB.CommandTypeEnum.adCmdText
         rs = New ADODB.Recordset
-        rs = cmd.Execute
-        If rs.EOF And rs.BOF Then
-        Else
-            rs.MoveFirst()
-            ' count is a zero-based row offset from the first match: 2 leaves the third row
-            ' current. An empty result skips MoveFirst, which would raise.
-            rs.Move(count)
-        End If
-        rs.ActiveConnection = Nothing
-
-        dbCon.Close()
+        Try
+            rs = cmd.Execute
+            If rs.EOF And rs.BOF Then
+            Else
+                rs.MoveFirst()
+                ' count is a zero-based row offset from the first match: 2 leaves the third row
+                ' current. An empty result skips MoveFirst, which would raise.
+                rs.Move(count)
+            End If
+            rs.ActiveConnection = Nothing
+        Finally
+            dbCon.Close()
+        End Try
         Return rs
     End Function
 
@@ -824,9 +827,12 @@ ErrMsg1:
         cmd.CommandText = "SELECT data_name,data_date,data_value FROM report.txt WHERE data_name = '" & Replace(data_name, "'", "''") & "' AND LEFT(data_date,8) = '" & Replace(data_date, "'", "''") & "' ORDER BY data_date ASC"
         cmd.CommandType = ADODB.CommandTypeEnum.adCmdText
         rs = New ADODB.Recordset
-        rs = cmd.Execute
-        rs.ActiveConnection = Nothing
-        dbCon.Close()
+        Try
+            rs = cmd.Execute
+            rs.ActiveConnection = Nothing
+        Finally
+            dbCon.Close()
+        End Try
         Return rs
     End Function
 
@@ -890,7 +896,7 @@ ErrMsg1:
         DeCrypt = strReturn
     End Function
 
-    Private Declare Function InternetAttemptConnect Lib "wininet" (ByVal dwReserved As Long) As Long
+    Private Declare Function InternetAttemptConnect Lib "wininet" (ByVal dwReserved As Integer) As Integer
     ''' <summary>
     ''' InternetAttemptConnect returns 0 on success and an error code otherwise.
     ''' </summary>
