@@ -20,6 +20,17 @@ Public Class ParameterTests
         Return tabs.TabPages(0).Controls.OfType(Of TextBox)().First(Function(t) t.GetType() Is GetType(TextBox))
     End Function
 
+    ''' <summary>The text boxes of a tab, in the order the window reads them back.</summary>
+    Private Shared Function Boxes(ByVal window As Form, ByVal page As Integer) As TextBox()
+        Dim tabs = CType(window.Controls.Find("TabControl1", True)(0), TabControl)
+        Return tabs.TabPages(page).Controls.OfType(Of TextBox)().Where(Function(t) t.GetType() Is GetType(TextBox)).ToArray()
+    End Function
+
+    ''' <summary>The run hours (x100) that bytes 40 to 44 of the memory image hold.</summary>
+    Private Shared Function RunHours() As Long
+        Return CLng(CallPrivate(GetType(modFunctions), "readStat", CByte(40)))
+    End Function
+
     ''' <summary>Bytes the program writes back to a 527 or 547: parts 2 to 4 and 6 to 63.</summary>
     Private Shared Function Written(ByVal image As Byte()) As Byte()
         Return image.Skip(16).Take(24).Concat(image.Skip(48).Take(464)).ToArray()
@@ -96,5 +107,114 @@ Public Class ParameterTests
         Finally
             Threading.Thread.CurrentThread.CurrentCulture = saved
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub A527RunHoursShowAReadAgainAndGoBackAsEntered()
+        Dim image As Byte() = DeviceImage("527")
+        Using link As New SerialLink(45)
+            Dim form As frmMain = link.ConnectLocally("527")
+            link.ServeImage(image)
+            Try
+                paramWindow = New frmParameters
+                paramWindow.Show()
+                paramWindow.MenuItem2.PerformClick()
+                Assert.Equal("1234.56", Boxes(paramWindow, 5)(4).Text)
+                image(42) = CByte(image(42) + 1)
+                paramWindow.MenuItem2.PerformClick()
+                Assert.Equal("1234.72", Boxes(paramWindow, 5)(4).Text)
+
+                ' 70 and 16000 hours divide with a fraction of one half or more; 30 after them has
+                ' no 4096 or 2^20 unit left. The hours go into the image only with this flag.
+                parameterHoursModified = True
+                For Each hours As Integer In {70, 16000, 30}
+                    Boxes(paramWindow, 5)(4).Text = CStr(hours)
+                    CallPrivate(paramWindow, "restoreParameters527")
+                    Assert.Equal(hours * 100L, RunHours())
+                Next
+                paramWindow.Close()
+            Finally
+                parameterHoursModified = False
+                SerialLink.CloseLocally(form)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub A307RunHoursGoBackAsEntered()
+        Using link As New SerialLink(46)
+            Dim form As frmMain = link.ConnectLocally("307")
+            link.ServeImage(DeviceImage("307"))
+            Try
+                paramWindow = New frmParameters
+                paramWindow.Show()
+                paramWindow.MenuItem2.PerformClick()
+                parameterHoursModified = True
+                For Each hours As Integer In {6, 70, 16000, 30}
+                    Boxes(paramWindow, 5)(4).Text = CStr(hours)
+                    CallPrivate(paramWindow, "restoreParameters307")
+                    Assert.Equal(hours * 100L, RunHours())
+                Next
+                paramWindow.Close()
+            Finally
+                parameterHoursModified = False
+                SerialLink.CloseLocally(form)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub A547RunHoursShowAReadAgainAndGoBackAsEntered()
+        Dim image As Byte() = DeviceImage("547")
+        Using link As New SerialLink(47)
+            Dim form As frmMain = link.ConnectLocally("547")
+            link.ServeImage(image)
+            Try
+                paramWindow547 = New frmParameters547
+                paramWindow547.Show()
+                paramWindow547.MenuItem2.PerformClick()
+                Assert.Equal("1234.56", Boxes(paramWindow547, 6)(0).Text)
+                image(42) = CByte(image(42) + 1)
+                paramWindow547.MenuItem2.PerformClick()
+                Assert.Equal("1234.72", Boxes(paramWindow547, 6)(0).Text)
+
+                parameterHoursModified = True
+                For Each hours As Integer In {70, 16000, 30}
+                    Boxes(paramWindow547, 6)(0).Text = CStr(hours)
+                    CallPrivate(paramWindow547, "restoreParameters")
+                    Assert.Equal(hours * 100L, RunHours())
+                Next
+                paramWindow547.Close()
+            Finally
+                parameterHoursModified = False
+                SerialLink.CloseLocally(form)
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheParameterListingIsWrittenWhereTheEditorOpensIt()
+        Dim listing As String = Path.Combine(Application.StartupPath, "parameters.txt")
+        Dim elsewhere As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        ' The editor: a stand-in that returns at once.
+        Dim editor As String = Directory.CreateDirectory(Path.Combine(elsewhere, "bin")).FullName
+        File.Copy("/bin/true", Path.Combine(editor, "notepad.exe"), True)
+        Dim searched As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", editor & ":" & searched)
+        MainWindow()
+        For Each window As Form In {New frmParameters, New frmParameters547}
+            File.Delete(listing)
+            ' Opening a parameter file through the dialog leaves the current directory there.
+            Environment.CurrentDirectory = elsewhere
+            Try
+                MessagesOf(Sub() CallPrivate(window, "printToFile"))
+            Finally
+                Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+            End Try
+            Assert.True(File.Exists(listing))
+            window.Dispose()
+        Next
+        Environment.SetEnvironmentVariable("PATH", searched)
+        Directory.Delete(elsewhere, True)
     End Sub
 End Class

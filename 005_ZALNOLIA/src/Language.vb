@@ -14,12 +14,13 @@ Partial Public Class frmParameters
         ' stays off if any step below throws.
         MenuItem10.Enabled = False
 
-        ' Pages 0-4 are emptied so the rebuild does not stack new controls on old ones.
+        ' Pages 0-5 are emptied so the rebuild does not stack new controls on old ones.
         TabControl1.TabPages(0).Controls.Clear()
         TabControl1.TabPages(1).Controls.Clear()
         TabControl1.TabPages(2).Controls.Clear()
         TabControl1.TabPages(3).Controls.Clear()
         TabControl1.TabPages(4).Controls.Clear()
+        TabControl1.TabPages(5).Controls.Clear()
 
         ' Runs before any field is built, so every value passed below is read after it returns.
         getParameters()

@@ -460,7 +460,7 @@ Partial Public Class frmParameters
                     cevrilen1Opmode2_1 = LongToBinary(opmode2_1, True)
                     cevrilen2Opmode2_1 = cevrilen1Opmode2_1.Substring(cevrilen1Opmode2_1.Length - 1, 1)
                     OPMODE_2 = Convert.ToInt16(opmode2_7.ToString() & opmode2_6.ToString() & opmode2_5.ToString() & opmode2_4.ToString() & cevrilen2Opmode2_23.ToString() & _
-                                                  opmode2_1.ToString() & opmode2_0.ToString(), 2)
+                                                  cevrilen2Opmode2_1 & opmode2_0.ToString(), 2)
                     i = i + 1
                 ElseIf i = 3 Then
 
@@ -478,24 +478,24 @@ Partial Public Class frmParameters
                     longTypeValue = formatDataValueReverse(c.Text, "x0.01")
 
                     If longTypeValue >= &H100000 Then
-                        yuzlerComb = longTypeValue / &H100000
+                        yuzlerComb = longTypeValue \ &H100000
                         yuzlerSc = longTypeValue Mod &H100000
-                        onlarComb = (longTypeValue - (yuzlerComb * &H100000)) / &H1000
+                        onlarComb = (longTypeValue - (yuzlerComb * &H100000)) \ &H1000
                         onlarSc = (longTypeValue - (yuzlerComb * &H100000)) Mod &H1000
-                        uComb = (longTypeValue - yuzlerComb * &H100000 - onlarComb * &H1000) / 16
+                        uComb = (longTypeValue - yuzlerComb * &H100000 - onlarComb * &H1000) \ 16
                         uSc = (longTypeValue - yuzlerComb * &H100000 - onlarComb * &H1000) Mod 16
                     ElseIf longTypeValue >= &H1000 And longTypeValue < &H100000 Then
-                        onlarComb = longTypeValue / &H1000
+                        onlarComb = longTypeValue \ &H1000
                         onlarSc = longTypeValue Mod &H1000
-                        uComb = (longTypeValue - onlarComb * &H1000) / 16
+                        uComb = (longTypeValue - onlarComb * &H1000) \ 16
                         uSc = (longTypeValue - onlarComb * &H1000) Mod 16
                     ElseIf longTypeValue < &H1000 Then
-                        uComb = longTypeValue / 16
+                        uComb = longTypeValue \ 16
                         uSc = longTypeValue Mod 16
                     End If
                     ' Each uSc step clears one more low bit of a 16-character mask, so uSc = 4
-                    ' gives "1111111111110000". A negative hour count leaves uSc negative, so
-                    ' deger stays empty and the Substring calls below throw.
+                    ' gives "1111111111110000". A negative entry leaves uSc negative, so deger
+                    ' stays empty and the Substring calls below throw.
                     deger = ""
                     If uSc = 0 Then
                         deger = "1111111111111111"
@@ -535,16 +535,16 @@ Partial Public Class frmParameters
 
 
                     HOURS_Byte40 = Convert.ToInt16(deger.Substring(0, 8), 2)
-                    HOURS_Byte41 = Convert.ToInt16(deger.Substring(7, 8), 2)
+                    HOURS_Byte41 = Convert.ToInt16(deger.Substring(8, 8), 2)
 
                     '' hours_byte42 olarak alınıyor dikkat!!! ##################
-                    If uComb > 0 Then
+                    If uComb >= 0 Then
                         HOURS_Byte42 = Convert.ToByte(uComb)
                     End If
-                    If onlarComb > 0 Then
+                    If onlarComb >= 0 Then
                         HOURS_Byte43 = Convert.ToByte(onlarComb)
                     End If
-                    If yuzlerComb > 0 Then
+                    If yuzlerComb >= 0 Then
                         HOURS_Byte44 = Convert.ToByte(yuzlerComb)
                     End If
 
@@ -555,7 +555,7 @@ Partial Public Class frmParameters
                     OPMODE_1 = Convert.ToInt16(opmode1_7.ToString() & opmode1_6.ToString() & opmode1_5.ToString() & opmode1_4.ToString() & opmode1_3.ToString() & _
                                                opmode1_2.ToString() & opmode1_1.ToString() & opmode1_0.ToString(), 2)
                     OPMODE_2 = Convert.ToInt16(opmode2_7.ToString() & opmode2_6.ToString() & opmode2_5.ToString() & opmode2_4.ToString() & cevrilen2Opmode2_23.ToString() & _
-                                                 opmode2_1.ToString() & opmode2_0.ToString(), 2)
+                                                 cevrilen2Opmode2_1 & opmode2_0.ToString(), 2)
 
                     OPMODE_3 = Convert.ToInt16(opmode3_7.ToString() & opmode3_6.ToString() & opmode3_5.ToString() & opmode3_4.ToString() & opmode3_3.ToString() & opmode3_2.ToString() _
                                                 & cevrilen2Opmode3_01.ToString(), 2)

@@ -287,7 +287,7 @@ Partial Public Class frmParameters
                     fieldDesc = Split(LocRM.GetString("strParamIndefDesc"), ",")
                     cboFieldOrderNumbers = Split(LocRM.GetString("strParamIndef"), ",")
                     If ctlCount Mod 6 = 0 Then
-                        printString &= vbCrLf & "INDEF" & ctlCount \ 5 & " : " & fieldDesc(ctlCount \ 6)
+                        printString &= vbCrLf & "INDEF" & ctlCount \ 6 & " : " & fieldDesc(ctlCount \ 6)
                         ' All six branches reduce to 83 + ctlCount, because (ctlCount \ 6) * 6 +
                         ' ctlCount Mod 6 equals ctlCount. For example, ctlCount 7 gives parameter
                         ' 90, the second field of the second input.
@@ -360,14 +360,13 @@ Partial Public Class frmParameters
     End Sub
 
     ''' <summary>
-    ''' Writes the same report as sendToPrinter to parameters.txt and opens it in Notepad. The file
-    ''' is created relative to the current directory, while Notepad is given
-    ''' Application.StartupPath, so both must be the same folder for the report to open.
+    ''' Writes the same report as sendToPrinter to parameters.txt in Application.StartupPath and
+    ''' opens it in Notepad.
     ''' </summary>
     Private Sub printToFile()
 
-        If System.IO.File.Exists("parameters.txt") = True Then
-            System.IO.File.Delete("parameters.txt")
+        If System.IO.File.Exists(Application.StartupPath & "\parameters.txt") = True Then
+            System.IO.File.Delete(Application.StartupPath & "\parameters.txt")
         End If
         Dim strField, strWeekDayOn, strTimeOff As String
         Dim FileNumber As System.IO.FileStream
@@ -380,7 +379,7 @@ Partial Public Class frmParameters
         Dim strIndefCount As Integer
         Dim strWeekDayOff As String
         Dim setDay As Boolean
-        FileNumber = System.IO.File.Create("parameters.txt")
+        FileNumber = System.IO.File.Create(Application.StartupPath & "\parameters.txt")
         sw = New System.IO.StreamWriter(FileNumber)
         'print start 'Factory Configuration
 
@@ -469,7 +468,7 @@ Partial Public Class frmParameters
                     fieldDesc = Split(LocRM.GetString("strParamIndefDesc"), ",")
                     cboFieldOrderNumbers = Split(LocRM.GetString("strParamIndef"), ",")
                     If ctlCount Mod 6 = 0 Then
-                        sw.WriteLine("INDEF" & ctlCount \ 5 & " : " & fieldDesc(ctlCount \ 6))
+                        sw.WriteLine("INDEF" & ctlCount \ 6 & " : " & fieldDesc(ctlCount \ 6))
                         sw.WriteLine(formatParameterLabel(Val(83 + (ctlCount \ 6) * 6) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
                     ElseIf ctlCount Mod 6 = 1 Then
                         sw.WriteLine(formatParameterLabel(Val(83 + (ctlCount \ 6) * 6 + 1) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
@@ -523,7 +522,7 @@ Partial Public Class frmParameters
         sw.Close()
         FileNumber.Close()
         MsgBox(LocRM.GetString("strParamFileCreated"))
-        If System.IO.File.Exists("parameters.txt") Then
+        If System.IO.File.Exists(Application.StartupPath & "\parameters.txt") Then
             Shell("notepad.exe " & Application.StartupPath & "\parameters.txt", AppWinStyle.NormalFocus)
         End If
 

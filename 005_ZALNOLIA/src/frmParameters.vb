@@ -398,7 +398,7 @@ Partial Public Class frmParameters
                     opmode2_1 = formatDataValueReverse(cBase.Text, programTypesOnlyPC(g))
                     cevrilen1Opmode2_1 = LongToBinary(opmode2_1, True)
                     cevrilen2Opmode2_1 = cevrilen1Opmode2_1.Substring(cevrilen1Opmode2_1.Length - 1, 1)
-                    OPMODE_2 = Convert.ToInt16(opmode2_7.ToString + opmode2_6.ToString + opmode2_5.ToString + opmode2_4.ToString + cevrilen2Opmode2_23.ToString + opmode2_1.ToString + opmode2_0.ToString, 2)
+                    OPMODE_2 = Convert.ToInt16(opmode2_7.ToString + opmode2_6.ToString + opmode2_5.ToString + opmode2_4.ToString + cevrilen2Opmode2_23.ToString + cevrilen2Opmode2_1 + opmode2_0.ToString, 2)
                     g = g + 1
                 ElseIf g = 3 Then
                     opmode3_01 = formatDataValueReverse(cBase.Text, programTypesOnlyPC(g))
@@ -409,9 +409,8 @@ Partial Public Class frmParameters
                 ElseIf g = 4 Then
                     ' The hours entry (with its two decimals) is multiplied by 100 and split into
                     ' 2^20 day units, 4096 hour units and 16 minute units, with the remainder in
-                    ' xminute. VB "/" divides as Double and the assignment to Integer rounds to
-                    ' nearest, ties to even, while Mod is exact. For example, 50 gives 5000: hour 1,
-                    ' remainder 904, minute 56 (56.5 rounded), xminute 8.
+                    ' xminute. For example, 50 gives 5000: hour 1, remainder 904, minute 56,
+                    ' xminute 8.
                     Dim saat As Long = formatDataValueReverse(cBase.Text, "x0.01")
                     Dim day As Integer
                     Dim xday As Double
@@ -421,24 +420,24 @@ Partial Public Class frmParameters
                     Dim xminute As Double
 
                     If saat >= 1048576 Then
-                        day = (saat / 1048576)
+                        day = (saat \ 1048576)
                         xday = saat Mod 1048576
-                        hour = (saat - (day * 1048576)) / 4096
+                        hour = (saat - (day * 1048576)) \ 4096
                         xhour = (saat - (day * 1048576)) Mod 4096
-                        minute = (saat - (day * 1048576) - (hour * 4096)) / 16
+                        minute = (saat - (day * 1048576) - (hour * 4096)) \ 16
                         xminute = (saat - (day * 1048576) - (hour * 4096)) Mod 16
 
 
                     ElseIf ((saat >= 4096) And (saat < 1048576)) Then
 
-                        hour = (saat / 4096)
+                        hour = (saat \ 4096)
                         xhour = saat Mod 4096
-                        minute = (saat - (hour * 4096)) / 16
+                        minute = (saat - (hour * 4096)) \ 16
                         xminute = (saat - (hour * 4096)) Mod 16
 
 
                     ElseIf ((saat < 4096)) Then
-                        minute = (saat) / 16
+                        minute = (saat) \ 16
                         xminute = (saat) Mod 16
 
 
@@ -506,16 +505,16 @@ Partial Public Class frmParameters
                     hBit = cevrilentime.Substring(8, 8)
                     HOURS_Byte40 = Convert.ToInt16(lBit, 2)
                     HOURS_Byte41 = Convert.ToInt16(hBit, 2)
-                    ' A zero count skips the assignment, so that byte keeps whatever value it held
-                    ' before this call. Convert.ToByte throws OverflowException above 255.
-                    If minute > 0 Then
+                    ' A zero count is written as zero too. Convert.ToByte throws OverflowException
+                    ' above 255.
+                    If minute >= 0 Then
                         HOURS_Byte42 = Convert.ToByte(minute)
                     End If
-                    If hour > 0 Then
+                    If hour >= 0 Then
                         HOURS_Byte43 = Convert.ToByte(hour)
                     End If
 
-                    If day > 0 Then
+                    If day >= 0 Then
                         HOURS_Byte44 = Convert.ToByte(day)
                     End If
                     g = g + 1
@@ -523,7 +522,7 @@ Partial Public Class frmParameters
                     ' this tab and opmode3_2 from tab 0. This is the last OPMODE rebuild before
                     ' the message is built.
                     OPMODE_1 = Convert.ToInt16(opmode1_7.ToString + opmode1_6.ToString + opmode1_5.ToString + opmode1_4.ToString + opmode1_3.ToString + opmode1_2.ToString + opmode1_1.ToString + opmode1_0.ToString, 2)
-                    OPMODE_2 = Convert.ToInt16(opmode2_7.ToString + opmode2_6.ToString + opmode2_5.ToString + opmode2_4.ToString + cevrilen2Opmode2_23.ToString + opmode2_1.ToString + opmode2_0.ToString, 2)
+                    OPMODE_2 = Convert.ToInt16(opmode2_7.ToString + opmode2_6.ToString + opmode2_5.ToString + opmode2_4.ToString + cevrilen2Opmode2_23.ToString + cevrilen2Opmode2_1 + opmode2_0.ToString, 2)
                     OPMODE_3 = Convert.ToInt16(opmode3_7.ToString + opmode3_6.ToString + opmode3_5.ToString + opmode3_4.ToString + opmode3_3.ToString + opmode3_2.ToString + cevrilen2Opmode3_01.ToString, 2)
 
 

@@ -469,22 +469,20 @@ Partial Public Class frmParameters547
                     Dim L1, L2, L3 As Integer
                     Dim comb1, comb2, comb3 As Double
 
-                    ' Math.Round rounds to the nearest whole number, with ties going to even,
-                    ' rather than truncating the quotient.
                     If HOURS_Long >= 1048576 Then
-                        L1 = Math.Round((HOURS_Long / 1048576))
+                        L1 = HOURS_Long \ 1048576
                         comb1 = (HOURS_Long) Mod (1048576)
-                        L2 = Math.Round((((HOURS_Long - (L1 * 1048576))) / 4096))
+                        L2 = (HOURS_Long - (L1 * 1048576)) \ 4096
                         comb2 = (HOURS_Long - (L1 * 1048576)) Mod 4096
-                        L3 = Math.Round((((HOURS_Long - (L1 * 1048576)) - (L2 * 4096))) / 16)
+                        L3 = ((HOURS_Long - (L1 * 1048576)) - (L2 * 4096)) \ 16
                         comb3 = ((HOURS_Long - (L1 * 1048576)) - (L2 * 4096)) Mod 16
                     ElseIf HOURS_Long >= 4096 And HOURS_Long < 1048576 Then
-                        L2 = Math.Round(HOURS_Long / 4096)
+                        L2 = HOURS_Long \ 4096
                         comb2 = (HOURS_Long) Mod (4096)
-                        L3 = Math.Round(((HOURS_Long - (L2 * 4096))) / 16)
+                        L3 = (HOURS_Long - (L2 * 4096)) \ 16
                         comb3 = (HOURS_Long - (L2 * 4096)) Mod 16
                     ElseIf HOURS_Long < 4096 Then
-                        L3 = Math.Round(HOURS_Long / 16)
+                        L3 = HOURS_Long \ 16
                         comb3 = (HOURS_Long) Mod (16)
                     End If
 
@@ -514,12 +512,11 @@ Partial Public Class frmParameters547
                     If comb3 = 15 Then L5 = "1000000000000000"
                     If comb3 = 16 Then L5 = "0000000000000000"
                     HOURS_Byte40 = Convert.ToInt16(L5.Substring(0, 8), 2)
-                    HOURS_Byte41 = Convert.ToInt16(L5.Substring(7, 8), 2)
-                    ' A zero count leaves the byte's earlier value in place rather than writing
-                    ' zero.
-                    If L3 > 0 Then HOURS_Byte42 = L3
-                    If L2 > 0 Then HOURS_Byte43 = L2
-                    If L1 > 0 Then HOURS_Byte44 = L1
+                    HOURS_Byte41 = Convert.ToInt16(L5.Substring(8, 8), 2)
+                    ' A zero count is written as zero too.
+                    If L3 >= 0 Then HOURS_Byte42 = L3
+                    If L2 >= 0 Then HOURS_Byte43 = L2
+                    If L1 >= 0 Then HOURS_Byte44 = L1
 
                     sayac += 1
                     ' Each field is written as digits and the whole string is read as base 2, with
@@ -541,7 +538,7 @@ Partial Public Class frmParameters547
                                                opmode2_5.ToString &
                                                opmode2_4.ToString &
                                                cevrilen2Opmode2_23.ToString &
-                                               opmode2_1.ToString &
+                                               cevrilen2Opmode2_1 &
                                                opmode2_0.ToString, 2)
 
                     OPMODE_3 = Convert.ToInt16(opmode3_7.ToString &

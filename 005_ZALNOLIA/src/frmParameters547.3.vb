@@ -358,11 +358,11 @@ Partial Public Class frmParameters547
         Dim i As Integer
         Dim Index As Integer
         ' Any earlier listing is deleted, so each run writes a fresh file.
-        If System.IO.File.Exists("parameters.txt") = True Then
-            System.IO.File.Delete("parameters.txt")
+        If System.IO.File.Exists(Application.StartupPath & "\parameters.txt") = True Then
+            System.IO.File.Delete(Application.StartupPath & "\parameters.txt")
         End If
 
-        fs = System.IO.File.Create("parameters.txt")
+        fs = System.IO.File.Create(Application.StartupPath & "\parameters.txt")
 
         Dim sw As New System.IO.StreamWriter(fs)
         sw.WriteLine("************************************************************")
@@ -514,7 +514,7 @@ Partial Public Class frmParameters547
 
         ' open parameter text file in an Editor
         MsgBox(LocRM.GetString("strParamFileCreated"))
-        If System.IO.File.Exists("parameters.txt") = True Then
+        If System.IO.File.Exists(Application.StartupPath & "\parameters.txt") = True Then
             Shell("notepad.exe " & Application.StartupPath & "\parameters.txt", AppWinStyle.NormalFocus)
         End If
 

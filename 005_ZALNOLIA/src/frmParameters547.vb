@@ -4,7 +4,7 @@ Partial Public Class frmParameters547
     Private Sub initComponents()
         ' Disabled while the tabs are built; enabled again on the last line.
         Me.MenuItem10.Enabled = False
-        ' Tabs 0 to 5 are emptied first so that calling this again does not add a second set of
+        ' Tabs 0 to 6 are emptied first so that calling this again does not add a second set of
         ' controls on top of the first.
         TabControl1.TabPages(0).Controls.Clear()
         TabControl1.TabPages(1).Controls.Clear()
@@ -12,6 +12,7 @@ Partial Public Class frmParameters547
         TabControl1.TabPages(3).Controls.Clear()
         TabControl1.TabPages(4).Controls.Clear()
         TabControl1.TabPages(5).Controls.Clear()
+        TabControl1.TabPages(6).Controls.Clear()
         ' Runs before any field is created. Every call below takes its starting value from members
         ' such as lcd_contrast or OPMODE_1 as they stand at that moment.
         getParameters()
