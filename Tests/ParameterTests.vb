@@ -109,30 +109,33 @@ Public Class ParameterTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub A527RunHoursShowAReadAgainAndGoBackAsEntered()
-        Dim image As Byte() = DeviceImage("527")
-        Using link As New SerialLink(45)
-            Dim form As frmMain = link.ConnectLocally("527")
+    ''' <summary>
+    ''' Reads a model's parameters, and again after the device's hours counter went up by 16 units,
+    ''' which rebuilds the tabs. Then writes hours back to the image: 6 leaves a remainder below 16, 70
+    ''' and 16000 divide with a fraction of one half or more, and 30 after them has no 4096 or 2^20
+    ''' unit left. The hours go into the image only with parameterHoursModified.
+    ''' </summary>
+    Private Shared Sub RunHoursShowAReadAgainAndGoBackAsEntered(ByVal model As String, ByVal number As Integer, ByVal window As Form,
+                                                               ByVal read As Action, ByVal page As Integer, ByVal box As Integer, ByVal restore As String)
+        Dim image As Byte() = DeviceImage(model)
+        Using link As New SerialLink(number)
+            Dim form As frmMain = link.ConnectLocally(model)
             link.ServeImage(image)
             Try
-                paramWindow = New frmParameters
-                paramWindow.Show()
-                paramWindow.MenuItem2.PerformClick()
-                Assert.Equal("1234.56", Boxes(paramWindow, 5)(4).Text)
+                window.Show()
+                read()
+                Dim shown As Decimal = Decimal.Parse(Boxes(window, page)(box).Text, Globalization.CultureInfo.InvariantCulture)
                 image(42) = CByte(image(42) + 1)
-                paramWindow.MenuItem2.PerformClick()
-                Assert.Equal("1234.72", Boxes(paramWindow, 5)(4).Text)
+                read()
+                Assert.Equal(shown + 0.16D, Decimal.Parse(Boxes(window, page)(box).Text, Globalization.CultureInfo.InvariantCulture))
 
-                ' 70 and 16000 hours divide with a fraction of one half or more; 30 after them has
-                ' no 4096 or 2^20 unit left. The hours go into the image only with this flag.
                 parameterHoursModified = True
-                For Each hours As Integer In {70, 16000, 30}
-                    Boxes(paramWindow, 5)(4).Text = CStr(hours)
-                    CallPrivate(paramWindow, "restoreParameters527")
+                For Each hours As Integer In {6, 70, 16000, 30}
+                    Boxes(window, page)(box).Text = CStr(hours)
+                    CallPrivate(window, restore)
                     Assert.Equal(hours * 100L, RunHours())
                 Next
-                paramWindow.Close()
+                window.Close()
             Finally
                 parameterHoursModified = False
                 SerialLink.CloseLocally(form)
@@ -141,55 +144,21 @@ Public Class ParameterTests
     End Sub
 
     <Fact>
-    Public Sub A307RunHoursGoBackAsEntered()
-        Using link As New SerialLink(46)
-            Dim form As frmMain = link.ConnectLocally("307")
-            link.ServeImage(DeviceImage("307"))
-            Try
-                paramWindow = New frmParameters
-                paramWindow.Show()
-                paramWindow.MenuItem2.PerformClick()
-                parameterHoursModified = True
-                For Each hours As Integer In {6, 70, 16000, 30}
-                    Boxes(paramWindow, 5)(4).Text = CStr(hours)
-                    CallPrivate(paramWindow, "restoreParameters307")
-                    Assert.Equal(hours * 100L, RunHours())
-                Next
-                paramWindow.Close()
-            Finally
-                parameterHoursModified = False
-                SerialLink.CloseLocally(form)
-            End Try
-        End Using
+    Public Sub A527RunHoursShowAReadAgainAndGoBackAsEntered()
+        paramWindow = New frmParameters
+        RunHoursShowAReadAgainAndGoBackAsEntered("527", 45, paramWindow, Sub() paramWindow.MenuItem2.PerformClick(), 5, 4, "restoreParameters527")
+    End Sub
+
+    <Fact>
+    Public Sub A307RunHoursShowAReadAgainAndGoBackAsEntered()
+        paramWindow = New frmParameters
+        RunHoursShowAReadAgainAndGoBackAsEntered("307", 46, paramWindow, Sub() paramWindow.MenuItem2.PerformClick(), 5, 4, "restoreParameters307")
     End Sub
 
     <Fact>
     Public Sub A547RunHoursShowAReadAgainAndGoBackAsEntered()
-        Dim image As Byte() = DeviceImage("547")
-        Using link As New SerialLink(47)
-            Dim form As frmMain = link.ConnectLocally("547")
-            link.ServeImage(image)
-            Try
-                paramWindow547 = New frmParameters547
-                paramWindow547.Show()
-                paramWindow547.MenuItem2.PerformClick()
-                Assert.Equal("1234.56", Boxes(paramWindow547, 6)(0).Text)
-                image(42) = CByte(image(42) + 1)
-                paramWindow547.MenuItem2.PerformClick()
-                Assert.Equal("1234.72", Boxes(paramWindow547, 6)(0).Text)
-
-                parameterHoursModified = True
-                For Each hours As Integer In {70, 16000, 30}
-                    Boxes(paramWindow547, 6)(0).Text = CStr(hours)
-                    CallPrivate(paramWindow547, "restoreParameters")
-                    Assert.Equal(hours * 100L, RunHours())
-                Next
-                paramWindow547.Close()
-            Finally
-                parameterHoursModified = False
-                SerialLink.CloseLocally(form)
-            End Try
-        End Using
+        paramWindow547 = New frmParameters547
+        RunHoursShowAReadAgainAndGoBackAsEntered("547", 47, paramWindow547, Sub() paramWindow547.MenuItem2.PerformClick(), 6, 0, "restoreParameters")
     End Sub
 
     <Fact>
