@@ -15,11 +15,6 @@ Public Class ParameterTests
         Return image.ToArray()
     End Function
 
-    Private Shared Function FirstBox(ByVal window As Form) As TextBox
-        Dim tabs = CType(window.Controls.Find("TabControl1", True)(0), TabControl)
-        Return tabs.TabPages(0).Controls.OfType(Of TextBox)().First(Function(t) t.GetType() Is GetType(TextBox))
-    End Function
-
     ''' <summary>The text boxes of a tab, in the order the window reads them back.</summary>
     Private Shared Function Boxes(ByVal window As Form, ByVal page As Integer) As TextBox()
         Dim tabs = CType(window.Controls.Find("TabControl1", True)(0), TabControl)
@@ -52,7 +47,7 @@ Public Class ParameterTests
                 CallPrivate(paramWindow, "restoreParameters527")
                 Assert.Equal(Written(image), Written(eepromBuf527))
 
-                Dim box As TextBox = FirstBox(paramWindow)
+                Dim box As TextBox = Boxes(paramWindow, 0)(0)
                 Dim edited As String = CStr(CInt(box.Text) + 1)
                 box.Text = edited
                 paramWindow.MenuItem5.PerformClick()
@@ -65,7 +60,7 @@ Public Class ParameterTests
                 paramWindow = New frmParameters
                 paramWindow.Show()
                 paramWindow.MenuItem2.PerformClick()
-                Assert.Equal(edited, FirstBox(paramWindow).Text)
+                Assert.Equal(edited, Boxes(paramWindow, 0)(0).Text)
                 paramWindow.Close()
             Finally
                 saveParametersToDevice = False
