@@ -20,7 +20,7 @@ namespace AxixvoVan
         public virtual void setLanguage(ref string language)
         {
             // ocx is set only in AttachInterfaces, so calls made before the control exists throw.
-            if ((this.ocx == null))
+            if (this.ocx == null)
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("setLanguage", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
@@ -29,7 +29,7 @@ namespace AxixvoVan
         
         public virtual void setVar(ref string variable, ref string value, ref short side)
         {
-            if ((this.ocx == null))
+            if (this.ocx == null)
             {
                 throw new System.Windows.Forms.AxHost.InvalidActiveXStateException("setVar", System.Windows.Forms.AxHost.ActiveXInvokeKind.MethodInvoke);
             }
@@ -67,7 +67,7 @@ namespace AxixvoVan
             try
             {
                 // A failed cast leaves ocx null, so setLanguage and setVar throw.
-                this.ocx = ((ixvoVan._ctlGauge)(this.GetOcx()));
+                this.ocx = (ixvoVan._ctlGauge)this.GetOcx();
             }
             catch (System.Exception)
             {
