@@ -2,12 +2,8 @@ namespace ixvoVan
 {
     using System;
     using System.Collections;
-    using System.Diagnostics.CodeAnalysis;
     using System.Reflection;
-    using System.Runtime.CompilerServices;
-    using System.Runtime.InteropServices;
     using System.Runtime.InteropServices.ComTypes;
-    using System.Security.Permissions;
 
     internal sealed partial class __ctlGauge_EventProvider : __ctlGauge_Event, IDisposable
     {
@@ -22,12 +18,8 @@ namespace ixvoVan
         /// </summary>
         private void Init()
         {
-            IConnectionPoint point = null;
-            Guid riid = new Guid(new byte[] { 
-                0xff, 0xf1, 0x3b, 0x4c, 0xba, 0xa2, 0x83, 0x41, 0x81, 0xd1, 0x12, 0xdb, 0x72, 0xaa, 1, 0xf4
-             });
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out point);
-            this.m_ConnectionPoint = (IConnectionPoint) point;
+            Guid riid = typeof(__ctlGauge).GUID;
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out this.m_ConnectionPoint);
             this.m_aEventSinkHelpers = new ArrayList();
         }
 
