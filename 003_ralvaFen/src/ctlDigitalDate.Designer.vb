@@ -10,7 +10,7 @@ Partial Class ctlDigitalDate
         End If
         MyBase.Dispose(Disposing)
     End Sub
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents tmrColon As System.Windows.Forms.Timer
     Friend WithEvents lblColon1 As System.Windows.Forms.Label
     Friend WithEvents lblColon2 As System.Windows.Forms.Label
 
@@ -23,14 +23,14 @@ Partial Class ctlDigitalDate
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.tmrColon = New System.Windows.Forms.Timer(Me.components)
         Me.lblColon1 = New System.Windows.Forms.Label
         Me.lblColon2 = New System.Windows.Forms.Label
         Me.SuspendLayout()
         '
-        'Timer1
+        'tmrColon
         '
-        Me.Timer1.Interval = 500
+        Me.tmrColon.Interval = 500
         '
         'lblColon1
         '

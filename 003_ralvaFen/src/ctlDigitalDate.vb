@@ -1,5 +1,4 @@
 Option Strict Off
-Imports VB = Microsoft.VisualBasic
 ''' <summary>
 ''' Six seven-segment digits built from PictureBox segments, with two label dots between digit
 ''' pairs. All sizes follow from the control's height.
@@ -65,29 +64,19 @@ Imports VB = Microsoft.VisualBasic
         ' moving the segments.
         value = number
 
-        Dim numberWithComma As String
-        Dim numberWithCommaLength As Integer
         Dim tempNumber As String
-        Dim tempNumberLength As Integer
-        Dim paddedZeros As String
         Dim segmentBit As Byte
 
-        numberWithComma = number
-        System.Diagnostics.Debug.WriteLine(InStr(numberWithComma, ","))
+        System.Diagnostics.Debug.WriteLine(InStr(number, ","))
 
 
         'takes the comma out if there is one
         tempNumber = Replace(number, ",", "")
 
-        tempNumberLength = Len(tempNumber)
-
-        'pad the number with zeros
-        paddedZeros = Space(6 - tempNumberLength)
-
         ' Padding uses spaces, which match no digit case, so unused leading positions stay dark.
         ' For example 42 becomes "    42". More than six characters gives Space a negative count
         ' and it raises an error.
-        tempNumber = paddedZeros & tempNumber
+        tempNumber = Space(6 - Len(tempNumber)) & tempNumber
 
         For count = 0 To 6
             'get a bit pattern for the number to write
@@ -172,12 +161,12 @@ Imports VB = Microsoft.VisualBasic
 
 
     '**********************************************************************************
-    ' Timer1_Tick
+    ' tmrColon_Tick
     '
     ' Handles the blinking of the colon
     '**********************************************************************************
 
-    Private Sub Timer1_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Timer1.Tick
+    Private Sub tmrColon_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tmrColon.Tick
         ' Static keeps its value between ticks and starts at 0, so the first tick dims the dots.
         Static dot As Short
         ' Each tick flips the state, so with the 500 ms interval the dots spend 500 ms lit and 500
@@ -272,13 +261,13 @@ Imports VB = Microsoft.VisualBasic
     ''' <summary>
     ''' Every repaint recomputes the whole layout and recolours all 42 segments.
     ''' </summary>
-    Private Sub ctlGauge_Paint(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub ctlDigitalDate_Paint(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
 
-        ctlGauge_Resize(Me, New System.EventArgs)
+        ctlDigitalDate_Resize(Me, New System.EventArgs)
 
     End Sub
 
-    Private Sub ctlGauge_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
+    Private Sub ctlDigitalDate_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
 
         drawGauge()
 
@@ -401,7 +390,7 @@ Imports VB = Microsoft.VisualBasic
             '*****************************************************
             'colons 1
             Dim oldFont As System.Drawing.Font = lblColon1.Font
-            lblColon1.Font = New System.Drawing.Font("Arial", (CDbl(digitWidth * 3)), System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(162, Byte))
+            lblColon1.Font = New System.Drawing.Font("Arial", digitWidth * 3, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(162, Byte))
             If lblColon1.Font IsNot oldFont Then oldFont.Dispose()
             lblColon1.Left = line2(2).Left
             ' Centres the dot vertically. Option Strict Off lets the Double result be assigned to
@@ -502,7 +491,7 @@ Imports VB = Microsoft.VisualBasic
 
             'colons 2
             oldFont = lblColon2.Font
-            lblColon2.Font = New System.Drawing.Font("Arial", (CDbl(digitWidth * 3)), System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(162, Byte))
+            lblColon2.Font = New System.Drawing.Font("Arial", digitWidth * 3, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(162, Byte))
             If lblColon2.Font IsNot oldFont Then oldFont.Dispose()
             lblColon2.Left = line4(2).Left
             lblColon2.Top = (Me.Height - lblColon2.Height) / 2
