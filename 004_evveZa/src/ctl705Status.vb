@@ -7,7 +7,7 @@ Imports System.Windows.Forms
     ''' <summary>
     ''' Carries the animation's FSCommand command and args strings unchanged to the host.
     ''' </summary>
-    Public Event Deneme(ByVal flashCommand As Object, ByVal flashArgs As Object)
+    Public Event FSCommand(ByVal flashCommand As Object, ByVal flashArgs As Object)
 
     Public Sub New()
         InitializeComponent()
@@ -28,12 +28,12 @@ Imports System.Windows.Forms
     ''' <summary>
     ''' Every repaint re-fits the Flash control to the current size, not only a resize.
     ''' </summary>
-    Private Sub ctlGauge_Paint(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub ctl705Status_Paint(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ''  Raised when the user control needs to be (re-)drawn.
-        ctlGauge_Resize(Me, New System.EventArgs())
+        ctl705Status_Resize(Me, New System.EventArgs())
     End Sub
 
-    Private Sub ctlGauge_Resize(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
+    Private Sub ctl705Status_Resize(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
         ''  User resized the control, so re-draw.
         drawGauge()
     End Sub
@@ -77,14 +77,11 @@ Imports System.Windows.Forms
         End If
     End Sub
     Public Sub ShockwaveFlash1_FSCommand(ByVal sender As Object, ByVal e As AxShockwaveFlashObjects._IShockwaveFlashEvents_FSCommandEvent) Handles ShockwaveFlash1.FSCommand
-        Dim flashCommand As String = e.command
-        Dim flashArgs As String = e.args
-
-        Flash_Degerleri(flashCommand, flashArgs)
+        Flash_Degerleri(e.command, e.args)
     End Sub
     Public Sub Flash_Degerleri(ByVal flashCommand, ByVal flashArgs)
 
-        RaiseEvent Deneme(flashCommand, flashArgs)
+        RaiseEvent FSCommand(flashCommand, flashArgs)
     End Sub
 
 

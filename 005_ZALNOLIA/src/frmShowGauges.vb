@@ -33,7 +33,7 @@ Public Class frmShowGauges
                     Case "ctl705Status"
                         gauge = New evveZa.ctl705Status
                         gauge.Size = New Size(216, 110)
-                        AddHandler CType(gauge, evveZa.ctl705Status).Deneme, AddressOf status_Deneme
+                        AddHandler CType(gauge, evveZa.ctl705Status).FSCommand, AddressOf status_FSCommand
                     Case Else
                         gauge = New ralvaFen.ctlDigitalDate
                         If row("variable") = "date" Then dateDisplay = gauge Else clockDisplay = gauge
@@ -97,7 +97,7 @@ Public Class frmShowGauges
     ''' <summary>
     ''' The run-mode buttons of the status panel send their command to the device.
     ''' </summary>
-    Private Sub status_Deneme(ByVal flashCommand As Object, ByVal flashArgs As Object)
+    Private Sub status_FSCommand(ByVal flashCommand As Object, ByVal flashArgs As Object)
         updateStatus(flashCommand)
     End Sub
 
