@@ -1,9 +1,10 @@
 #!/usr/bin/env bash
-# Builds every part (the tests reference them all) and runs the tests under Mono, forms on an Xvfb
-# display when none is set.
+# Builds every part (the tests reference all but the C# gauge wrapper, built on its own) and runs the
+# tests under Mono, forms on an Xvfb display when none is set.
 set -euo pipefail
 root="$(cd "$(dirname "$0")" && pwd)"
 dotnet build "$root/Tests/ZALNOLIA.Tests.vbproj" -nologo -v q
+dotnet build "$root/AxixvoVan/AxixvoVan.csproj" -nologo -v q
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48"
 if [ -z "${DISPLAY:-}" ]; then
   Xvfb :97 -screen 0 1280x1024x24 & xvfb=$!
