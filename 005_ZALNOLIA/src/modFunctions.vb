@@ -584,14 +584,12 @@ ErrMsg1:
                     With CType(ctl, TabControl)
                         For Each item As TabPage In .TabPages
                             If item.Name = "TabPage1" Then
-                                With CType(ctl, TabControl)
-                                    For Each subCtl As Control In item.Controls
-                                        If subCtl.Name = name Then
-                                            GetControl = subCtl
-                                            Exit For
-                                        End If
-                                    Next
-                                End With
+                                For Each subCtl As Control In item.Controls
+                                    If subCtl.Name = name Then
+                                        GetControl = subCtl
+                                        Exit For
+                                    End If
+                                Next
                             End If
                         Next
                     End With
