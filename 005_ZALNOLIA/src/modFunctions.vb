@@ -661,19 +661,19 @@ ErrMsg1:
         For Each ctl In frmCtl.Controls
             If ctl.Name = gaugeName Then
                 If ctl.GetType().ToString() = "AxdtkmGauge1.AxctlGauge" Then
-                    Dim ctlTestGauge As New AxdtkmGauge1.AxctlGauge
+                    Dim ctlTestGauge As AxdtkmGauge1.AxctlGauge
                     ctlTestGauge = GetControl(frmCtl, ctl.Name)
                     getGauge1 = ctlTestGauge
                 End If
 
                 If ctl.GetType().ToString() = "AxdtkmGauge2.AxctlGauge" Then
-                    Dim ctlTestGauge2 As New AxdtkmGauge2.AxctlGauge
-                    ctlTestGauge2 = GetControl(frmCtl, ctl.Name)
-                    getGauge1 = ctlTestGauge2
+                    Dim ctlTestGauge As AxdtkmGauge2.AxctlGauge
+                    ctlTestGauge = GetControl(frmCtl, ctl.Name)
+                    getGauge1 = ctlTestGauge
                 End If
 
                 If ctl.GetType().ToString() = "AxdtkmGauge3.AxctlGauge" Then
-                    Dim ctlTestGauge As New AxdtkmGauge3.AxctlGauge
+                    Dim ctlTestGauge As AxdtkmGauge3.AxctlGauge
                     ctlTestGauge = GetControl(frmCtl, ctl.Name)
                     getGauge1 = ctlTestGauge
                 End If
