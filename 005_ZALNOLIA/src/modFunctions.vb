@@ -701,20 +701,20 @@ ErrMsg1:
     ''' DoEvents. DoEvents lets other UI events run during the wait, including ones that re-enter
     ''' this code.
     ''' </summary>
-    Public Sub Delay(ByVal delayMiliSeconds As Integer)
+    Public Sub Delay(ByVal delaySeconds As Integer)
         Dim currentTime As Integer
-        Dim tmp As Integer
-        Dim tmp1 As Integer
+        Dim secondsCounted As Integer
+        Dim lastSecond As Integer
 
-        tmp = 0
-        tmp1 = 0
+        secondsCounted = 0
+        lastSecond = 0
 
-        Do Until tmp > (delayMiliSeconds)
+        Do Until secondsCounted > (delaySeconds)
             System.Windows.Forms.Application.DoEvents()
             currentTime = DateAndTime.Timer
-            If currentTime <> tmp1 Then
-                tmp1 = DateAndTime.Timer
-                tmp = tmp + 1
+            If currentTime <> lastSecond Then
+                lastSecond = DateAndTime.Timer
+                secondsCounted = secondsCounted + 1
             End If
         Loop
     End Sub
