@@ -17,7 +17,6 @@ Public Class frmSettings
         ' It stays False if the dialog closes without a successful save.
         saveOptions = False
 
-        Dim serialPort2() As String
         Dim index1 As Integer
         Dim portNames() As String = IO.Ports.SerialPort.GetPortNames()
         Dim index2 As Integer
@@ -31,8 +30,6 @@ Public Class frmSettings
             index1 = index1 + 1
         Next
 
-
-        serialPort2 = IO.Ports.SerialPort.GetPortNames()
 
         For Each gsmPort In portNames
             cmbGSMport.Items.Add(New Mylist(gsmPort, CStr(index2)))
