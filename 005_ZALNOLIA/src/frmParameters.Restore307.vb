@@ -12,13 +12,13 @@ Partial Public Class frmParameters
         Dim c As Control
         Dim y = 0
         Dim combo As ComboBox
-        Dim c2B12B3B4, cB5, cB6 As String
-        Dim c1B12B3B4 As String
-        Dim c2B34, cB5B6 As String
+        Dim bits23, bit6, bit7 As String
+        Dim bits01 As String
+        Dim bit4, bit5 As String
         Dim deger As String
         Dim uComb, yuzlerComb, onlarComb As Integer
         Dim uSc, yuzlerSc, onlarSc As Double
-        Dim longTypeValue As Long
+        Dim saat As Long
 
         ' Text boxes are matched to fields only by their position in the Controls collection, and
         ' position i also picks programTypes(i). Reordering or adding a text box on this tab
@@ -40,9 +40,9 @@ Partial Public Class frmParameters
 
                     ' Only the last two characters of LongToBinary's result are kept, and they
                     ' fill bits 3 and 2 of OPMODE_2.
-                    opmode2_23 = CStr(formatDataValueReverse(c.Text, programTypes(1)))
+                    opmode2_23 = formatDataValueReverse(c.Text, programTypes(1))
 
-                    cevrilen1Opmode2_23 = LongToBinary(CLng(opmode2_23), True)
+                    cevrilen1Opmode2_23 = LongToBinary(opmode2_23, True)
 
                     cevrilen2Opmode2_23 = cevrilen1Opmode2_23.Substring(cevrilen1Opmode2_23.Length - 2, 2)
 
@@ -316,16 +316,16 @@ Partial Public Class frmParameters
                 ' indexes 2 and 3 give 21.
                 If y Mod 4 = 0 Then
                     lowComb = (combo.SelectedIndex + 1) * 6
-                    Debug.WriteLine("LowByte İlki    " & CStr(combo.SelectedIndex))
+                    Debug.WriteLine("LowByte İlki    " & combo.SelectedIndex)
                 ElseIf y Mod 4 = 1 Then
                     lowSc = combo.SelectedIndex
-                    Debug.WriteLine("LowByte ikinci    " & CStr(combo.SelectedIndex))
+                    Debug.WriteLine("LowByte ikinci    " & combo.SelectedIndex)
                 ElseIf y Mod 4 = 2 Then
                     highComb = (combo.SelectedIndex + 1) * 6
-                    Debug.WriteLine("LowByte  ucuncu   " & CStr(combo.SelectedIndex))
+                    Debug.WriteLine("LowByte  ucuncu   " & combo.SelectedIndex)
                 ElseIf y Mod 4 = 3 Then
                     highSc = combo.SelectedIndex
-                    Debug.WriteLine("LowByte  Dorduncu   " & CStr(combo.SelectedIndex))
+                    Debug.WriteLine("LowByte  Dorduncu   " & combo.SelectedIndex)
                 End If
 
                 ' The low byte is stored after the second combo of a group and the high byte after
@@ -353,35 +353,35 @@ Partial Public Class frmParameters
                         Case 0
                             ' Padding with "000" and keeping the last two characters forces a
                             ' two-digit field, so "1" becomes "01".
-                            c1B12B3B4 = cBIN(combo.SelectedIndex)
+                            bits01 = cBIN(combo.SelectedIndex)
 
-                            c1B12B3B4 = ("000" & c1B12B3B4)
-                            c1B12B3B4 = c1B12B3B4.Substring(c1B12B3B4.Length - 2, 2)
+                            bits01 = ("000" & bits01)
+                            bits01 = bits01.Substring(bits01.Length - 2, 2)
 
                         Case 1
-                            c2B12B3B4 = cBIN(combo.SelectedIndex)
+                            bits23 = cBIN(combo.SelectedIndex)
 
                             '3 bit aldiği icin basa 0 eklendigi icin 0 itibariyle iki alinacak
 
-                            c2B12B3B4 = ("000" & c2B12B3B4)
-                            c2B12B3B4 = c2B12B3B4.Substring(c2B12B3B4.Length - 2, 2)
+                            bits23 = ("000" & bits23)
+                            bits23 = bits23.Substring(bits23.Length - 2, 2)
 
                         Case 2
-                            c2B34 = cBIN(combo.SelectedIndex)
+                            bit4 = cBIN(combo.SelectedIndex)
 
                         Case 3
-                            cB5B6 = cBIN(combo.SelectedIndex)
+                            bit5 = cBIN(combo.SelectedIndex)
 
                         Case 4
-                            cB5 = cBIN(combo.SelectedIndex)
+                            bit6 = cBIN(combo.SelectedIndex)
                         Case 5
-                            cB6 = cBIN(combo.SelectedIndex)
+                            bit7 = cBIN(combo.SelectedIndex)
 
                             ' This is written only on the sixth combo of a group, and i \ 6 gives
-                            ' entries 0 to 7. Digits run from cB6 down to c1B12B3B4. The last two
+                            ' entries 0 to 7. Digits run from bit7 down to bits01. The last two
                             ' fields are always two digits wide; the other four take whatever
                             ' width cBIN returns.
-                            INDEF(i \ 6) = Convert.ToInt16(cB6 & cB5 & cB5B6 & c2B34 & c2B12B3B4 & c1B12B3B4, 2)
+                            INDEF(i \ 6) = Convert.ToInt16(bit7 & bit6 & bit5 & bit4 & bits23 & bits01, 2)
 
                     End Select
                 Else
@@ -464,9 +464,9 @@ Partial Public Class frmParameters
                     i = i + 1
                 ElseIf i = 3 Then
 
-                    opmode3_01 = CStr(formatDataValueReverse(c.Text, programTypesOnlyPC(3)))
+                    opmode3_01 = formatDataValueReverse(c.Text, programTypesOnlyPC(3))
 
-                    cevrilen1Opmode3_01 = LongToBinary(CLng(opmode3_01), True)
+                    cevrilen1Opmode3_01 = LongToBinary(opmode3_01, True)
                     cevrilen2Opmode3_01 = cevrilen1Opmode3_01.Substring(cevrilen1Opmode3_01.Length - 2, 2)
 
                     i = i + 1
@@ -475,23 +475,23 @@ Partial Public Class frmParameters
                     ' &H100000, &H1000 and 16, plus a remainder below 16. Example: 5 hours gives
                     ' 500, so uComb = 31 and uSc = 4 (31 * 16 + 4). Non-numeric text throws
                     ' FormatException.
-                    longTypeValue = formatDataValueReverse(c.Text, "x0.01")
+                    saat = formatDataValueReverse(c.Text, "x0.01")
 
-                    If longTypeValue >= &H100000 Then
-                        yuzlerComb = longTypeValue \ &H100000
-                        yuzlerSc = longTypeValue Mod &H100000
-                        onlarComb = (longTypeValue - (yuzlerComb * &H100000)) \ &H1000
-                        onlarSc = (longTypeValue - (yuzlerComb * &H100000)) Mod &H1000
-                        uComb = (longTypeValue - yuzlerComb * &H100000 - onlarComb * &H1000) \ 16
-                        uSc = (longTypeValue - yuzlerComb * &H100000 - onlarComb * &H1000) Mod 16
-                    ElseIf longTypeValue >= &H1000 And longTypeValue < &H100000 Then
-                        onlarComb = longTypeValue \ &H1000
-                        onlarSc = longTypeValue Mod &H1000
-                        uComb = (longTypeValue - onlarComb * &H1000) \ 16
-                        uSc = (longTypeValue - onlarComb * &H1000) Mod 16
-                    ElseIf longTypeValue < &H1000 Then
-                        uComb = longTypeValue \ 16
-                        uSc = longTypeValue Mod 16
+                    If saat >= &H100000 Then
+                        yuzlerComb = saat \ &H100000
+                        yuzlerSc = saat Mod &H100000
+                        onlarComb = (saat - (yuzlerComb * &H100000)) \ &H1000
+                        onlarSc = (saat - (yuzlerComb * &H100000)) Mod &H1000
+                        uComb = (saat - yuzlerComb * &H100000 - onlarComb * &H1000) \ 16
+                        uSc = (saat - yuzlerComb * &H100000 - onlarComb * &H1000) Mod 16
+                    ElseIf saat >= &H1000 And saat < &H100000 Then
+                        onlarComb = saat \ &H1000
+                        onlarSc = saat Mod &H1000
+                        uComb = (saat - onlarComb * &H1000) \ 16
+                        uSc = (saat - onlarComb * &H1000) Mod 16
+                    ElseIf saat < &H1000 Then
+                        uComb = saat \ 16
+                        uSc = saat Mod 16
                     End If
                     ' Each uSc step clears one more low bit of a 16-character mask, so uSc = 4
                     ' gives "1111111111110000". A negative entry leaves uSc negative, so deger
@@ -561,7 +561,7 @@ Partial Public Class frmParameters
                                                 & cevrilen2Opmode3_01.ToString(), 2)
 
                 ElseIf i = 5 And chooseDevice = "307m" Then
-                    SerialLetter = CByte(c.Text)
+                    SerialLetter = c.Text
 
                     i = i + 1
                 ElseIf i = 6 And chooseDevice = "307m" Then
@@ -599,7 +599,7 @@ Partial Public Class frmParameters
                     ' SerialLetter and PASS replace any set above. The text must be exactly one
                     ' character and is stored as its character code; Convert.ToChar throws
                     ' otherwise and CByte throws above 255.
-                    SerialLetter = CByte(AscW(Convert.ToChar(c.Text)))
+                    SerialLetter = AscW(Convert.ToChar(c.Text))
 
                     i = i + 1
                 ElseIf i = 1 Then
