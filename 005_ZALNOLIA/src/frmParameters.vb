@@ -17,7 +17,7 @@ Partial Public Class frmParameters
         Dim g As Integer = 0
         Dim h As Integer = 0
         Dim t As Integer
-        Dim boxreturn As String
+        Dim SixBit6 As String
         Dim SixBit1 As String
         Dim SixBit2 As String
         Dim SixBit3 As String
@@ -326,11 +326,11 @@ Partial Public Class frmParameters
 
                         SixBit5 = cBIN(curr_cbox.SelectedIndex)
                     ElseIf ((g Mod 6) = 5) Then
-                        boxreturn = cBIN(curr_cbox.SelectedIndex)
+                        SixBit6 = cBIN(curr_cbox.SelectedIndex)
                         ' Boxes are joined last to first, so the first box lands in the lowest two
                         ' bits. INDEF is stored only on the sixth box, and g \ 6 is the group
                         ' index, e.g. g = 11 gives INDEF(1).
-                        INDEF(g \ 6) = Convert.ToInt16(boxreturn + SixBit5 + SixBit4 + SixBit3 + SixBit2 + SixBit1, 2)
+                        INDEF(g \ 6) = Convert.ToInt16(SixBit6 + SixBit5 + SixBit4 + SixBit3 + SixBit2 + SixBit1, 2)
                     End If
 
                 Else
@@ -537,13 +537,13 @@ Partial Public Class frmParameters
 
                     g = g + 1
                 ElseIf (g = 5) And chooseDevice <> "307m" Then
-                    TELNO1 = (cBase.Text)
+                    TELNO1 = cBase.Text
                     g = g + 1
                 ElseIf (g = 6) And chooseDevice <> "307m" Then
-                    TELNO2 = (cBase.Text)
+                    TELNO2 = cBase.Text
                     g = g + 1
                 ElseIf (g = 7) And chooseDevice <> "307m" Then
-                    TELNO3 = (cBase.Text)
+                    TELNO3 = cBase.Text
                     g = g + 1
                 ElseIf (g = 8) And chooseDevice <> "307m" Then
                     SIID = cBase.Text
