@@ -182,15 +182,15 @@ Partial Public Class frmParameters
     End Sub
     Private Sub sendToPrinter()
         Dim printString As String
-        Dim strWeekDayOn, strTimeOff As String
+        Dim strHoursON, strMinOFF As String
         Dim ctlCount As Integer = 0
         Dim strLbl As Integer
         Dim ctl As Control
         Dim Cbo As ComboBox
         Dim strIndefCount As Integer
-        Dim strTimeOn As String
+        Dim strMinON As String
         Dim panelNum As Integer
-        Dim strWeekDayOff As String
+        Dim strHoursOFF As String
         ' print start 'Factory Configuration
         printString = "************************************************************"
         printString = printString & vbCrLf & LocRM.GetString("strPrintGenParam")
@@ -212,10 +212,10 @@ Partial Public Class frmParameters
         Next
         ctlCount = 0
         panelNum = 0
-        strWeekDayOn = ""
-        strTimeOn = ""
-        strWeekDayOff = ""
-        strTimeOff = ""
+        strHoursON = ""
+        strMinON = ""
+        strHoursOFF = ""
+        strMinOFF = ""
         For Each ctl In TabPage3.Controls
             If ctl.GetType().ToString() = "System.Windows.Forms.ComboBox" Then
                 Cbo = CType(ctl, ComboBox)
@@ -225,37 +225,37 @@ Partial Public Class frmParameters
                     printString &= vbCrLf & "************************************************************"
                 End If
 
-                ' Schedule combo boxes come in groups of four: on weekday, on time, off weekday,
-                ' off time.
+                ' Schedule combo boxes come in groups of four: on hour, on minute, off hour,
+                ' off minute.
                 If ctlCount Mod 4 = 0 Then
-                    strWeekDayOn = Cbo.Text
-                    ' A lone "0" is widened to "00" so the day and time fields stay two characters
-                    ' wide.
-                    If strWeekDayOn = "0" Then strWeekDayOn = "00"
+                    strHoursON = Cbo.Text
+                    ' A lone "0" is widened to "00" so the hour and minute fields stay two
+                    ' characters wide.
+                    If strHoursON = "0" Then strHoursON = "00"
 
                 ElseIf ctlCount Mod 4 = 1 Then
-                    strTimeOn = Cbo.Text
-                    If strTimeOn = "0" Then strTimeOn = "00"
+                    strMinON = Cbo.Text
+                    If strMinON = "0" Then strMinON = "00"
 
                 ElseIf ctlCount Mod 4 = 2 Then
-                    strWeekDayOff = Cbo.Text
-                    If strWeekDayOff = "0" Then strWeekDayOff = "00"
+                    strHoursOFF = Cbo.Text
+                    If strHoursOFF = "0" Then strHoursOFF = "00"
 
                 ElseIf ctlCount Mod 4 = 3 Then
-                    strTimeOff = Cbo.Text
-                    If strTimeOff = "0" Then strTimeOff = "00"
+                    strMinOFF = Cbo.Text
+                    If strMinOFF = "0" Then strMinOFF = "00"
 
                 End If
                 ' ON is written after the second box of a group and OFF after the fourth, each
                 ' taking the next number from 51. strIndefCount starts at the Integer default of
                 ' 0, so the first group prints 51 ON and 52 OFF, and the second prints 53 and 54.
                 If ctlCount Mod 4 = 1 Then
-                    ' The label is cut to 10 characters, so a longer day:time text loses its end.
-                    printString &= vbCrLf & formatParameterLabel(Val(51 + strIndefCount) & ":" & strWeekDayOn & ":" & strTimeOn, 10, " ") & " ON"
+                    ' The label is cut to 10 characters, so a longer hour:minute text loses its end.
+                    printString &= vbCrLf & formatParameterLabel(Val(51 + strIndefCount) & ":" & strHoursON & ":" & strMinON, 10, " ") & " ON"
                     panelNum += 1
                     strIndefCount += 1
                 ElseIf ctlCount Mod 4 = 3 Then
-                    printString &= vbCrLf & formatParameterLabel(Val(51 + strIndefCount) & ":" & strWeekDayOff & ":" & strTimeOff, 10, " ") & " OFF"
+                    printString &= vbCrLf & formatParameterLabel(Val(51 + strIndefCount) & ":" & strHoursOFF & ":" & strMinOFF, 10, " ") & " OFF"
                     panelNum += 1
                     strIndefCount += 1
                 End If
@@ -368,16 +368,16 @@ Partial Public Class frmParameters
         If System.IO.File.Exists(Application.StartupPath & "\parameters.txt") = True Then
             System.IO.File.Delete(Application.StartupPath & "\parameters.txt")
         End If
-        Dim strField, strWeekDayOn, strTimeOff As String
+        Dim strField, strHoursON, strMinOFF As String
         Dim FileNumber As System.IO.FileStream
         Dim ctlCount As Integer
         Dim strLbl As Integer
         Dim ctl As Control
         Dim panelNum As Integer
         Dim sw As System.IO.StreamWriter
-        Dim strTimeOn, strField16 As String
+        Dim strMinON, strField16 As String
         Dim strIndefCount As Integer
-        Dim strWeekDayOff As String
+        Dim strHoursOFF As String
         Dim setDay As Boolean
         FileNumber = System.IO.File.Create(Application.StartupPath & "\parameters.txt")
         sw = New System.IO.StreamWriter(FileNumber)
@@ -401,10 +401,10 @@ Partial Public Class frmParameters
         ctlCount = 0
         panelNum = 0
         strIndefCount = 0
-        strWeekDayOn = ""
-        strTimeOn = ""
-        strWeekDayOff = ""
-        strTimeOff = ""
+        strHoursON = ""
+        strMinON = ""
+        strHoursOFF = ""
+        strMinOFF = ""
         strField = ""
         strField16 = ""
         For Each ctl In TabPage3.Controls
@@ -415,23 +415,23 @@ Partial Public Class frmParameters
                     sw.WriteLine("************************************************************")
                 End If
                 If ctlCount Mod 4 = 0 Then
-                    strWeekDayOn = ctl.Text
-                    If strWeekDayOn = "0" Then strWeekDayOn = "00"
+                    strHoursON = ctl.Text
+                    If strHoursON = "0" Then strHoursON = "00"
                     panelNum += 1
 
                 ElseIf ctlCount Mod 4 = 1 Then
-                    strTimeOn = ctl.Text
-                    If strTimeOn = "0" Then strTimeOn = "00"
+                    strMinON = ctl.Text
+                    If strMinON = "0" Then strMinON = "00"
                     panelNum += 1
 
                 ElseIf ctlCount Mod 4 = 2 Then
-                    strWeekDayOff = ctl.Text
-                    If strWeekDayOff = "0" Then strWeekDayOff = "00"
+                    strHoursOFF = ctl.Text
+                    If strHoursOFF = "0" Then strHoursOFF = "00"
                     panelNum += 1
 
                 ElseIf ctlCount Mod 4 = 3 Then
-                    strTimeOff = ctl.Text
-                    If strTimeOff = "0" Then strTimeOff = "00"
+                    strMinOFF = ctl.Text
+                    If strMinOFF = "0" Then strMinOFF = "00"
                     panelNum += 1
                     setDay = True
 
@@ -440,9 +440,9 @@ Partial Public Class frmParameters
                 ' box. The ON and OFF lines of that group are then written together, for example
                 ' 51 ON and 52 OFF for the first group.
                 If panelNum Mod 4 = 0 And setDay = True Then
-                    sw.WriteLine(Val(51 + strIndefCount) & " ON  :  " & strWeekDayOn & ":" & strTimeOn)
+                    sw.WriteLine(Val(51 + strIndefCount) & " ON  :  " & strHoursON & ":" & strMinON)
                     strIndefCount += 1
-                    sw.WriteLine(Val(51 + strIndefCount) & " OFF :  " & strWeekDayOff & ":" & strTimeOff)
+                    sw.WriteLine(Val(51 + strIndefCount) & " OFF :  " & strHoursOFF & ":" & strMinOFF)
                     strIndefCount += 1
                 End If
                 ctlCount += 1
