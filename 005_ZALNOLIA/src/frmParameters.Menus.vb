@@ -23,7 +23,7 @@ Partial Public Class frmParameters
             parameterHoursModified = False
             downloaded = False
             Dim filename As String = ""
-            Dim newFile() As String
+            Dim strFileParts() As String
             MenuItem2.Enabled = False
             dlgOpen.Filter = "PRM " & LocRM.GetString("strFiles" _
                              ) & "(*.prm)|*.prm"
@@ -35,7 +35,7 @@ Partial Public Class frmParameters
             If filename = "" Then Exit Sub
             ' As a Short, the counter limits the copy to buffers of at most 32768 bytes; a larger
             ' bound overflows into the handler.
-            Dim fileNumber As Short
+            Dim i As Short
             Dim eepromBufFile() As Byte
 
             ' The copy below takes exactly UBound + 1 bytes. A longer file has its tail ignored,
@@ -47,26 +47,26 @@ Partial Public Class frmParameters
             ' eepromBuf.
             If chooseDevice <> "527" And chooseDevice <> "537" And chooseDevice <> "547" Then
 
-                For fileNumber = 0 To UBound(eepromBuf)
-                    eepromBuf(fileNumber) = eepromBufFile(fileNumber)
-                    Debug.Write(fileNumber)
+                For i = 0 To UBound(eepromBuf)
+                    eepromBuf(i) = eepromBufFile(i)
+                    Debug.Write(i)
 
                 Next
 
                 formatEEPROMMessage()
             Else
-                For fileNumber = 0 To UBound(eepromBuf527)
-                    eepromBuf527(fileNumber) = eepromBufFile(fileNumber)
-                    Debug.Write(fileNumber)
+                For i = 0 To UBound(eepromBuf527)
+                    eepromBuf527(i) = eepromBufFile(i)
+                    Debug.Write(i)
                 Next
                 formatEEPROMMessage527()
             End If
 
             ' The last part after splitting on backslashes is the bare file name shown on the main
             ' form's write button.
-            newFile = filename.Split("\"c)
+            strFileParts = filename.Split("\"c)
             mainForm.btnWritetoDevice.Text = "Write " & vbCrLf
-            mainForm.btnWritetoDevice.Text &= "'" & newFile(newFile.Length - 1) & "'" & vbCrLf
+            mainForm.btnWritetoDevice.Text &= "'" & strFileParts(strFileParts.Length - 1) & "'" & vbCrLf
             mainForm.btnWritetoDevice.Text &= "  parameters to device"
             checkPassword()
             ' Writing to and reading from the unit are offered only while a unit is connected.
@@ -184,10 +184,10 @@ Partial Public Class frmParameters
         Dim printString As String
         Dim strHoursON, strMinOFF As String
         Dim ctlCount As Integer = 0
-        Dim strLbl As Integer
+        Dim paramNo As Integer
         Dim ctl As Control
         Dim Cbo As ComboBox
-        Dim strIndefCount As Integer
+        Dim paramIndex As Integer
         Dim strMinON As String
         Dim panelNum As Integer
         Dim strHoursOFF As String
@@ -206,8 +206,8 @@ Partial Public Class frmParameters
             If ctl.GetType().ToString() = "System.Windows.Forms.TextBox" Then
                 ' The label comes from programs at the number carried in the text box name, so
                 ' each name must contain its parameter index.
-                strLbl = Val(ExtractNumbers(ctl.Name))
-                printString &= vbCrLf & formatParameterLabel((programs(strLbl)), 30) & vbTab & ctl.Text
+                paramNo = Val(ExtractNumbers(ctl.Name))
+                printString &= vbCrLf & formatParameterLabel((programs(paramNo)), 30) & vbTab & ctl.Text
             End If
         Next
         ctlCount = 0
@@ -247,27 +247,27 @@ Partial Public Class frmParameters
 
                 End If
                 ' ON is written after the second box of a group and OFF after the fourth, each
-                ' taking the next number from 51. strIndefCount starts at the Integer default of
+                ' taking the next number from 51. paramIndex starts at the Integer default of
                 ' 0, so the first group prints 51 ON and 52 OFF, and the second prints 53 and 54.
                 If ctlCount Mod 4 = 1 Then
                     ' The label is cut to 10 characters, so a longer hour:minute text loses its end.
-                    printString &= vbCrLf & formatParameterLabel(Val(51 + strIndefCount) & ":" & strHoursON & ":" & strMinON, 10, " ") & " ON"
+                    printString &= vbCrLf & formatParameterLabel(Val(51 + paramIndex) & ":" & strHoursON & ":" & strMinON, 10, " ") & " ON"
                     panelNum += 1
-                    strIndefCount += 1
+                    paramIndex += 1
                 ElseIf ctlCount Mod 4 = 3 Then
-                    printString &= vbCrLf & formatParameterLabel(Val(51 + strIndefCount) & ":" & strHoursOFF & ":" & strMinOFF, 10, " ") & " OFF"
+                    printString &= vbCrLf & formatParameterLabel(Val(51 + paramIndex) & ":" & strHoursOFF & ":" & strMinOFF, 10, " ") & " OFF"
                     panelNum += 1
-                    strIndefCount += 1
+                    paramIndex += 1
                 End If
                 ctlCount += 1
 
             End If
         Next
         ctlCount = 0
-        strIndefCount = 0
+        paramIndex = 0
 
         For Each ctl In TabPage2.Controls
-            strIndefCount = 0
+            paramIndex = 0
             If (ctl.GetType().ToString() = "System.Windows.Forms.ComboBox") Then
                 Cbo = CType(ctl, ComboBox)
                 ' The first 48 combo boxes (0 to 47) are eight input definitions of six fields
@@ -368,19 +368,19 @@ Partial Public Class frmParameters
         If System.IO.File.Exists(Application.StartupPath & "\parameters.txt") = True Then
             System.IO.File.Delete(Application.StartupPath & "\parameters.txt")
         End If
-        Dim strField, strHoursON, strMinOFF As String
-        Dim FileNumber As System.IO.FileStream
+        Dim strHoursON, strMinOFF As String
+        Dim fs As System.IO.FileStream
         Dim ctlCount As Integer
-        Dim strLbl As Integer
+        Dim paramNo As Integer
         Dim ctl As Control
         Dim panelNum As Integer
         Dim sw As System.IO.StreamWriter
-        Dim strMinON, strField16 As String
-        Dim strIndefCount As Integer
+        Dim strMinON As String
+        Dim paramIndex As Integer
         Dim strHoursOFF As String
         Dim setDay As Boolean
-        FileNumber = System.IO.File.Create(Application.StartupPath & "\parameters.txt")
-        sw = New System.IO.StreamWriter(FileNumber)
+        fs = System.IO.File.Create(Application.StartupPath & "\parameters.txt")
+        sw = New System.IO.StreamWriter(fs)
         'print start 'Factory Configuration
 
         sw.WriteLine("************************************************************")
@@ -394,19 +394,17 @@ Partial Public Class frmParameters
         ctlCount = 0
         For Each ctl In TabPage1.Controls
             If ctl.GetType().ToString() = "System.Windows.Forms.TextBox" Then
-                strLbl = Val(ExtractNumbers(ctl.Name))
-                sw.WriteLine(formatParameterLabel((programs(strLbl)), 30) & vbTab & ctl.Text)
+                paramNo = Val(ExtractNumbers(ctl.Name))
+                sw.WriteLine(formatParameterLabel((programs(paramNo)), 30) & vbTab & ctl.Text)
             End If
         Next
         ctlCount = 0
         panelNum = 0
-        strIndefCount = 0
+        paramIndex = 0
         strHoursON = ""
         strMinON = ""
         strHoursOFF = ""
         strMinOFF = ""
-        strField = ""
-        strField16 = ""
         For Each ctl In TabPage3.Controls
             If ctl.GetType().ToString() = "System.Windows.Forms.ComboBox" Then
                 If ctlCount = 0 Then
@@ -440,10 +438,10 @@ Partial Public Class frmParameters
                 ' box. The ON and OFF lines of that group are then written together, for example
                 ' 51 ON and 52 OFF for the first group.
                 If panelNum Mod 4 = 0 And setDay = True Then
-                    sw.WriteLine(Val(51 + strIndefCount) & " ON  :  " & strHoursON & ":" & strMinON)
-                    strIndefCount += 1
-                    sw.WriteLine(Val(51 + strIndefCount) & " OFF :  " & strHoursOFF & ":" & strMinOFF)
-                    strIndefCount += 1
+                    sw.WriteLine(Val(51 + paramIndex) & " ON  :  " & strHoursON & ":" & strMinON)
+                    paramIndex += 1
+                    sw.WriteLine(Val(51 + paramIndex) & " OFF :  " & strHoursOFF & ":" & strMinOFF)
+                    paramIndex += 1
                 End If
                 ctlCount += 1
 
@@ -520,7 +518,7 @@ Partial Public Class frmParameters
         ' Closing the writer flushes its buffered text; without it the file could be short or
         ' empty when Notepad opens it.
         sw.Close()
-        FileNumber.Close()
+        fs.Close()
         MsgBox(LocRM.GetString("strParamFileCreated"))
         If System.IO.File.Exists(Application.StartupPath & "\parameters.txt") Then
             Shell("notepad.exe " & Application.StartupPath & "\parameters.txt", AppWinStyle.NormalFocus)
