@@ -25,8 +25,7 @@ Partial Public Class frmParameters
             Dim filename As String = ""
             Dim strFileParts() As String
             MenuItem2.Enabled = False
-            dlgOpen.Filter = "PRM " & LocRM.GetString("strFiles" _
-                             ) & "(*.prm)|*.prm"
+            dlgOpen.Filter = "PRM " & LocRM.GetString("strFiles") & "(*.prm)|*.prm"
             dlgOpen.FileName = ""
             dlgOpen.ShowDialog()
             filename = dlgOpen.FileName()
@@ -207,7 +206,7 @@ Partial Public Class frmParameters
                 ' The label comes from programs at the number carried in the text box name, so
                 ' each name must contain its parameter index.
                 paramNo = Val(ExtractNumbers(ctl.Name))
-                printString &= vbCrLf & formatParameterLabel((programs(paramNo)), 30) & vbTab & ctl.Text
+                printString &= vbCrLf & formatParameterLabel(programs(paramNo), 30) & vbTab & ctl.Text
             End If
         Next
         ctlCount = 0
@@ -251,11 +250,11 @@ Partial Public Class frmParameters
                 ' 0, so the first group prints 51 ON and 52 OFF, and the second prints 53 and 54.
                 If ctlCount Mod 4 = 1 Then
                     ' The label is cut to 10 characters, so a longer hour:minute text loses its end.
-                    printString &= vbCrLf & formatParameterLabel(Val(51 + paramIndex) & ":" & strHoursON & ":" & strMinON, 10, " ") & " ON"
+                    printString &= vbCrLf & formatParameterLabel(51 + paramIndex & ":" & strHoursON & ":" & strMinON, 10, " ") & " ON"
                     panelNum += 1
                     paramIndex += 1
                 ElseIf ctlCount Mod 4 = 3 Then
-                    printString &= vbCrLf & formatParameterLabel(Val(51 + paramIndex) & ":" & strHoursOFF & ":" & strMinOFF, 10, " ") & " OFF"
+                    printString &= vbCrLf & formatParameterLabel(51 + paramIndex & ":" & strHoursOFF & ":" & strMinOFF, 10, " ") & " OFF"
                     panelNum += 1
                     paramIndex += 1
                 End If
@@ -291,17 +290,17 @@ Partial Public Class frmParameters
                         ' All six branches reduce to 83 + ctlCount, because (ctlCount \ 6) * 6 +
                         ' ctlCount Mod 6 equals ctlCount. For example, ctlCount 7 gives parameter
                         ' 90, the second field of the second input.
-                        printString &= vbCrLf & formatParameterLabel(Val(83 + (ctlCount \ 6) * 6) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
+                        printString &= vbCrLf & formatParameterLabel(83 + (ctlCount \ 6) * 6 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
                     ElseIf ctlCount Mod 6 = 1 Then
-                        printString &= vbCrLf & formatParameterLabel(Val(83 + (ctlCount \ 6) * 6 + 1) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
+                        printString &= vbCrLf & formatParameterLabel(83 + (ctlCount \ 6) * 6 + 1 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
                     ElseIf ctlCount Mod 6 = 2 Then
-                        printString &= vbCrLf & formatParameterLabel(Val(83 + (ctlCount \ 6) * 6 + 2) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
+                        printString &= vbCrLf & formatParameterLabel(83 + (ctlCount \ 6) * 6 + 2 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
                     ElseIf ctlCount Mod 6 = 3 Then
-                        printString &= vbCrLf & formatParameterLabel(Val(83 + (ctlCount \ 6) * 6 + 3) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
+                        printString &= vbCrLf & formatParameterLabel(83 + (ctlCount \ 6) * 6 + 3 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
                     ElseIf ctlCount Mod 6 = 4 Then
-                        printString &= vbCrLf & formatParameterLabel(Val(83 + (ctlCount \ 6) * 6 + 4) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
+                        printString &= vbCrLf & formatParameterLabel(83 + (ctlCount \ 6) * 6 + 4 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
                     ElseIf ctlCount Mod 6 = 5 Then
-                        printString &= vbCrLf & formatParameterLabel(Val(83 + (ctlCount \ 6) * 6 + 5) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
+                        printString &= vbCrLf & formatParameterLabel(83 + (ctlCount \ 6) * 6 + 5 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text
                     End If
                 Else
                     If ctlCount = 48 Then
@@ -335,11 +334,11 @@ Partial Public Class frmParameters
                 ' curve, so ctlCount 13 prints 144 in °C. From the 25th box on, only the even
                 ' (resistance) boxes are written.
                 If ctlCount Mod 2 = 0 Then
-                    printString &= vbCrLf & formatParameterLabel(Val(131 + ctlCount) & ":" & LocRM.GetString("lblResValue"), 30) & vbTab & ctl.Text & " ohm"
+                    printString &= vbCrLf & formatParameterLabel(131 + ctlCount & ":" & LocRM.GetString("lblResValue"), 30) & vbTab & ctl.Text & " ohm"
                 ElseIf ctlCount < 12 Then
-                    printString &= vbCrLf & formatParameterLabel(Val(131 + ctlCount) & ":" & LocRM.GetString("lblOilPress"), 30) & vbTab & ctl.Text & " bar"
+                    printString &= vbCrLf & formatParameterLabel(131 + ctlCount & ":" & LocRM.GetString("lblOilPress"), 30) & vbTab & ctl.Text & " bar"
                 ElseIf ctlCount < 24 Then
-                    printString &= vbCrLf & formatParameterLabel(Val(131 + ctlCount) & ":" & LocRM.GetString("lblCoolantTemp"), 30) & vbTab & ctl.Text & " °C"
+                    printString &= vbCrLf & formatParameterLabel(131 + ctlCount & ":" & LocRM.GetString("lblCoolantTemp"), 30) & vbTab & ctl.Text & " °C"
                 End If
                 ' A blank line closes each block of 12 boxes.
                 If ctlCount Mod 12 = 11 Then
@@ -365,8 +364,8 @@ Partial Public Class frmParameters
     ''' </summary>
     Private Sub printToFile()
 
-        If System.IO.File.Exists(Application.StartupPath & "\parameters.txt") = True Then
-            System.IO.File.Delete(Application.StartupPath & "\parameters.txt")
+        If System.IO.File.Exists(Application.StartupPath & "\" & parametersFile) = True Then
+            System.IO.File.Delete(Application.StartupPath & "\" & parametersFile)
         End If
         Dim strHoursON, strMinOFF As String
         Dim fs As System.IO.FileStream
@@ -379,7 +378,7 @@ Partial Public Class frmParameters
         Dim paramIndex As Integer
         Dim strHoursOFF As String
         Dim setDay As Boolean
-        fs = System.IO.File.Create(Application.StartupPath & "\parameters.txt")
+        fs = System.IO.File.Create(Application.StartupPath & "\" & parametersFile)
         sw = New System.IO.StreamWriter(fs)
         'print start 'Factory Configuration
 
@@ -395,7 +394,7 @@ Partial Public Class frmParameters
         For Each ctl In TabPage1.Controls
             If ctl.GetType().ToString() = "System.Windows.Forms.TextBox" Then
                 paramNo = Val(ExtractNumbers(ctl.Name))
-                sw.WriteLine(formatParameterLabel((programs(paramNo)), 30) & vbTab & ctl.Text)
+                sw.WriteLine(formatParameterLabel(programs(paramNo), 30) & vbTab & ctl.Text)
             End If
         Next
         ctlCount = 0
@@ -438,9 +437,9 @@ Partial Public Class frmParameters
                 ' box. The ON and OFF lines of that group are then written together, for example
                 ' 51 ON and 52 OFF for the first group.
                 If panelNum Mod 4 = 0 And setDay = True Then
-                    sw.WriteLine(Val(51 + paramIndex) & " ON  :  " & strHoursON & ":" & strMinON)
+                    sw.WriteLine(51 + paramIndex & " ON  :  " & strHoursON & ":" & strMinON)
                     paramIndex += 1
-                    sw.WriteLine(Val(51 + paramIndex) & " OFF :  " & strHoursOFF & ":" & strMinOFF)
+                    sw.WriteLine(51 + paramIndex & " OFF :  " & strHoursOFF & ":" & strMinOFF)
                     paramIndex += 1
                 End If
                 ctlCount += 1
@@ -467,17 +466,17 @@ Partial Public Class frmParameters
                     cboFieldOrderNumbers = Split(LocRM.GetString("strParamIndef"), ",")
                     If ctlCount Mod 6 = 0 Then
                         sw.WriteLine("INDEF" & ctlCount \ 6 & " : " & fieldDesc(ctlCount \ 6))
-                        sw.WriteLine(formatParameterLabel(Val(83 + (ctlCount \ 6) * 6) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
+                        sw.WriteLine(formatParameterLabel(83 + (ctlCount \ 6) * 6 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
                     ElseIf ctlCount Mod 6 = 1 Then
-                        sw.WriteLine(formatParameterLabel(Val(83 + (ctlCount \ 6) * 6 + 1) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
+                        sw.WriteLine(formatParameterLabel(83 + (ctlCount \ 6) * 6 + 1 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
                     ElseIf ctlCount Mod 6 = 2 Then
-                        sw.WriteLine(formatParameterLabel(Val(83 + (ctlCount \ 6) * 6 + 2) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
+                        sw.WriteLine(formatParameterLabel(83 + (ctlCount \ 6) * 6 + 2 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
                     ElseIf ctlCount Mod 6 = 3 Then
-                        sw.WriteLine(formatParameterLabel(Val(83 + (ctlCount \ 6) * 6 + 3) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
+                        sw.WriteLine(formatParameterLabel(83 + (ctlCount \ 6) * 6 + 3 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
                     ElseIf ctlCount Mod 6 = 4 Then
-                        sw.WriteLine(formatParameterLabel(Val(83 + (ctlCount \ 6) * 6 + 4) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
+                        sw.WriteLine(formatParameterLabel(83 + (ctlCount \ 6) * 6 + 4 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
                     ElseIf ctlCount Mod 6 = 5 Then
-                        sw.WriteLine(formatParameterLabel(Val(83 + (ctlCount \ 6) * 6 + 5) & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
+                        sw.WriteLine(formatParameterLabel(83 + (ctlCount \ 6) * 6 + 5 & ":" & cboFieldOrderNumbers(ctlCount Mod 6 + 1), 30) & vbTab & ctl.Text)
                     End If
                 Else
                     If ctlCount = 48 Then
@@ -497,17 +496,17 @@ Partial Public Class frmParameters
         For Each ctl In TabPage4.Controls
             If ctl.GetType().ToString() = "System.Windows.Forms.TextBox" Then
                 If ctlCount = 0 Then
-                    sw.WriteLine(formatParameterLabel((LocRM.GetString("strOilPress")), 25, " "))
+                    sw.WriteLine(formatParameterLabel(LocRM.GetString("strOilPress"), 25, " "))
                 End If
                 If ctlCount = 12 Then
-                    sw.WriteLine(formatParameterLabel((LocRM.GetString("strCoolantTemp")), 25, " "))
+                    sw.WriteLine(formatParameterLabel(LocRM.GetString("strCoolantTemp"), 25, " "))
                 End If
                 If ctlCount Mod 2 = 0 Then
-                    sw.WriteLine(formatParameterLabel(Val(131 + ctlCount) & ":" & LocRM.GetString("lblResValue"), 30) & vbTab & ctl.Text & " ohm")
+                    sw.WriteLine(formatParameterLabel(131 + ctlCount & ":" & LocRM.GetString("lblResValue"), 30) & vbTab & ctl.Text & " ohm")
                 ElseIf ctlCount < 12 Then
-                    sw.WriteLine(formatParameterLabel(Val(131 + ctlCount) & ":" & LocRM.GetString("lblOilPress"), 30) & vbTab & ctl.Text & " bar")
+                    sw.WriteLine(formatParameterLabel(131 + ctlCount & ":" & LocRM.GetString("lblOilPress"), 30) & vbTab & ctl.Text & " bar")
                 ElseIf ctlCount < 24 Then
-                    sw.WriteLine(formatParameterLabel(Val(131 + ctlCount) & ":" & LocRM.GetString("lblCoolantTemp"), 30) & vbTab & ctl.Text & " °C")
+                    sw.WriteLine(formatParameterLabel(131 + ctlCount & ":" & LocRM.GetString("lblCoolantTemp"), 30) & vbTab & ctl.Text & " °C")
                 End If
                 If ctlCount Mod 12 = 11 Then
                     sw.WriteLine(" ")
@@ -520,8 +519,8 @@ Partial Public Class frmParameters
         sw.Close()
         fs.Close()
         MsgBox(LocRM.GetString("strParamFileCreated"))
-        If System.IO.File.Exists(Application.StartupPath & "\parameters.txt") Then
-            Shell("notepad.exe " & Application.StartupPath & "\parameters.txt", AppWinStyle.NormalFocus)
+        If System.IO.File.Exists(Application.StartupPath & "\" & parametersFile) Then
+            Shell("notepad.exe " & Application.StartupPath & "\" & parametersFile, AppWinStyle.NormalFocus)
         End If
 
     End Sub
@@ -567,31 +566,31 @@ Partial Public Class frmParameters
     ''' characters. "Speed" at 8 becomes "Speed...", and a longer label is truncated. A Nothing
     ''' label joins as empty and yields all dots, and a negative strLength makes Substring throw.
     ''' </summary>
-    Private Function formatParameterLabel(ByVal paramaterLabel As String, ByVal strLength As Integer) As String
+    Private Function formatParameterLabel(ByVal parameterLabel As String, ByVal strLength As Integer) As String
         Dim i As Integer
         Dim returnString As String
 
 
         For i = 1 To strLength
-            paramaterLabel = paramaterLabel & "."
+            parameterLabel = parameterLabel & "."
         Next
 
-        returnString = paramaterLabel.Substring(0, strLength)
+        returnString = parameterLabel.Substring(0, strLength)
         Return returnString
     End Function
     ''' <summary>
     ''' Same rule with a chosen fill character: "ab" at 4 with a space gives "ab  ".
     ''' </summary>
-    Private Function formatParameterLabel(ByVal paramaterLabel As String, ByVal strLength As Integer, ByVal fillWith As Char) As String
+    Private Function formatParameterLabel(ByVal parameterLabel As String, ByVal strLength As Integer, ByVal fillWith As Char) As String
         Dim i As Integer
         Dim returnString As String
 
 
         For i = 1 To strLength
-            paramaterLabel = paramaterLabel & fillWith
+            parameterLabel = parameterLabel & fillWith
         Next
 
-        returnString = paramaterLabel.Substring(0, strLength)
+        returnString = parameterLabel.Substring(0, strLength)
         Return returnString
     End Function
 End Class
