@@ -358,11 +358,11 @@ Partial Public Class frmParameters547
         Dim i As Integer
         Dim Index As Integer
         ' Any earlier listing is deleted, so each run writes a fresh file.
-        If System.IO.File.Exists(Application.StartupPath & "\parameters.txt") = True Then
-            System.IO.File.Delete(Application.StartupPath & "\parameters.txt")
+        If System.IO.File.Exists(Application.StartupPath & "\" & parametersFile) = True Then
+            System.IO.File.Delete(Application.StartupPath & "\" & parametersFile)
         End If
 
-        fs = System.IO.File.Create(Application.StartupPath & "\parameters.txt")
+        fs = System.IO.File.Create(Application.StartupPath & "\" & parametersFile)
 
         Dim sw As New System.IO.StreamWriter(fs)
         sw.WriteLine("************************************************************")
@@ -381,14 +381,12 @@ Partial Public Class frmParameters547
 
         ' add weekly schedule lines to print
         i = 0
-        Dim j As Integer
         Dim k As Integer
         Dim bONOFF As Boolean
         Dim sHoursON As String
         Dim sHoursOFF As String
         Dim sMinOFF As String
         Dim sMinON As String
-        j = 0
         k = 0
         sHoursON = ""
         sHoursOFF = ""
@@ -443,9 +441,7 @@ Partial Public Class frmParameters547
         Next
 
         i = 0
-        j = 0
         For Each localControl In Me.TabPage2.Controls
-            j = 0
             If localControl.GetType.ToString = "System.Windows.Forms.ComboBox" Then
                 localCombo = localControl
                 If i <= 47 Then
@@ -514,8 +510,8 @@ Partial Public Class frmParameters547
 
         ' open parameter text file in an Editor
         MsgBox(LocRM.GetString("strParamFileCreated"))
-        If System.IO.File.Exists(Application.StartupPath & "\parameters.txt") = True Then
-            Shell("notepad.exe " & Application.StartupPath & "\parameters.txt", AppWinStyle.NormalFocus)
+        If System.IO.File.Exists(Application.StartupPath & "\" & parametersFile) = True Then
+            Shell("notepad.exe " & Application.StartupPath & "\" & parametersFile, AppWinStyle.NormalFocus)
         End If
 
     End Sub
@@ -534,7 +530,7 @@ Partial Public Class frmParameters547
         ' Position the Control according to 
         ' the specified panel's location.
         Dim locX As Integer = 0
-        Dim locY As Integer = 0
+        Dim extra As Integer = 0
         Dim p As Integer
 
         ' If panelIndex is greater than zero, iterate 
@@ -544,16 +540,16 @@ Partial Public Class frmParameters547
         If panelIndex > 0 Then
             For p = 0 To panelIndex - 1
                 locX += sbar.Panels(p).Width
-                locY += 1
+                extra += 1
             Next p
         End If
 
         ' Set the top and left values for the childCtl Control.
-        childCtl.Location = New Point(locX + locY, 2)
+        childCtl.Location = New Point(locX + extra, 2)
 
         ' Set the width and height for the childCtl Control.
         childCtl.Size = New _
-           Size(sbar.Panels(panelIndex).Width - locY, sbar.Height - 2)
+           Size(sbar.Panels(panelIndex).Width - extra, sbar.Height - 2)
 
     End Sub
     ' Print parameters to file
@@ -567,28 +563,28 @@ Partial Public Class frmParameters547
 
     'formats a string to the given length by adding extra characters ("." -char) to the end of the
     ' string
-    Private Function formatParameterLabel(ByVal paramaterLabel As String, ByVal strLength As Integer) As String
+    Private Function formatParameterLabel(ByVal parameterLabel As String, ByVal strLength As Integer) As String
         ' Appends strLength dots and then cuts the result to strLength, so shorter labels are
         ' padded and longer ones are truncated. For example, "96:abc" with length 10 becomes
         ' "96:abc....".
         Dim i As Integer
         For i = 1 To strLength
-            paramaterLabel &= "."
+            parameterLabel &= "."
         Next
-        formatParameterLabel = paramaterLabel.Substring(0, strLength)
+        formatParameterLabel = parameterLabel.Substring(0, strLength)
     End Function
 
     'formats a string to the given length by adding extra characters to the end of the
     ' string
-    Private Function formatParameterLabel(ByVal paramaterLabel As String, ByVal strLength As Integer, ByVal fillWith As Char) As String
+    Private Function formatParameterLabel(ByVal parameterLabel As String, ByVal strLength As Integer, ByVal fillWith As Char) As String
         ' Same as above, but padded with fillWith instead of dots.
         Dim i As Integer
         For i = 1 To strLength
-            paramaterLabel &= fillWith
+            parameterLabel &= fillWith
         Next
-        formatParameterLabel = paramaterLabel.Substring(0, strLength)
+        formatParameterLabel = parameterLabel.Substring(0, strLength)
     End Function
-    Private Sub frmParameters_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmParameters547_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If isDeviceConnected = True Then
             MenuItem2.Enabled = True
         Else
