@@ -463,60 +463,60 @@ Partial Public Class frmParameters547
                     Dim HOURS_Long As Long
                     ' The entered hours (with their two decimals) are scaled by 100, then split into
                     ' units of 1048576, 4096 and 16, plus a remainder from 0 to 15. For 60 hours,
-                    ' 6000 gives L2 = 1 with 1904 left, then L3 = 119 and comb3 = 0.
+                    ' 6000 gives hour = 1 with 1904 left, then minute = 119 and xminute = 0.
                     HOURS_Long = formatDataValueReverse(d.Text, "x0.01")
 
-                    Dim L1, L2, L3 As Integer
-                    Dim comb1, comb2, comb3 As Double
+                    Dim day, hour, minute As Integer
+                    Dim xday, xhour, xminute As Double
 
                     If HOURS_Long >= 1048576 Then
-                        L1 = HOURS_Long \ 1048576
-                        comb1 = (HOURS_Long) Mod (1048576)
-                        L2 = (HOURS_Long - (L1 * 1048576)) \ 4096
-                        comb2 = (HOURS_Long - (L1 * 1048576)) Mod 4096
-                        L3 = ((HOURS_Long - (L1 * 1048576)) - (L2 * 4096)) \ 16
-                        comb3 = ((HOURS_Long - (L1 * 1048576)) - (L2 * 4096)) Mod 16
+                        day = HOURS_Long \ 1048576
+                        xday = (HOURS_Long) Mod (1048576)
+                        hour = (HOURS_Long - (day * 1048576)) \ 4096
+                        xhour = (HOURS_Long - (day * 1048576)) Mod 4096
+                        minute = ((HOURS_Long - (day * 1048576)) - (hour * 4096)) \ 16
+                        xminute = ((HOURS_Long - (day * 1048576)) - (hour * 4096)) Mod 16
                     ElseIf HOURS_Long >= 4096 And HOURS_Long < 1048576 Then
-                        L2 = HOURS_Long \ 4096
-                        comb2 = (HOURS_Long) Mod (4096)
-                        L3 = (HOURS_Long - (L2 * 4096)) \ 16
-                        comb3 = (HOURS_Long - (L2 * 4096)) Mod 16
+                        hour = HOURS_Long \ 4096
+                        xhour = (HOURS_Long) Mod (4096)
+                        minute = (HOURS_Long - (hour * 4096)) \ 16
+                        xminute = (HOURS_Long - (hour * 4096)) Mod 16
                     ElseIf HOURS_Long < 4096 Then
-                        L3 = HOURS_Long \ 16
-                        comb3 = (HOURS_Long) Mod (16)
+                        minute = HOURS_Long \ 16
+                        xminute = (HOURS_Long) Mod (16)
                     End If
 
 
-                    Dim L5 As String
+                    Dim cevrilentime As String
 
-                    L5 = ""
+                    cevrilentime = ""
 
-                    ' comb3 sets how many low bits of the 16-bit pattern are cleared. A value of 0
+                    ' xminute sets how many low bits of the 16-bit pattern are cleared. A value of 0
                     ' leaves all ones, 3 clears the lowest three bits and 16 clears them all. With
-                    ' comb3 = 0 both pattern bytes become 255.
-                    If comb3 = 0 Then L5 = "1111111111111111"
-                    If comb3 = 1 Then L5 = "1111111111111110"
-                    If comb3 = 2 Then L5 = "1111111111111100"
-                    If comb3 = 3 Then L5 = "1111111111111000"
-                    If comb3 = 4 Then L5 = "1111111111110000"
-                    If comb3 = 5 Then L5 = "1111111111100000"
-                    If comb3 = 6 Then L5 = "1111111111000000"
-                    If comb3 = 7 Then L5 = "1111111110000000"
-                    If comb3 = 8 Then L5 = "1111111100000000"
-                    If comb3 = 9 Then L5 = "1111111000000000"
-                    If comb3 = 10 Then L5 = "1111110000000000"
-                    If comb3 = 11 Then L5 = "1111100000000000"
-                    If comb3 = 12 Then L5 = "1111000000000000"
-                    If comb3 = 13 Then L5 = "1110000000000000"
-                    If comb3 = 14 Then L5 = "1100000000000000"
-                    If comb3 = 15 Then L5 = "1000000000000000"
-                    If comb3 = 16 Then L5 = "0000000000000000"
-                    HOURS_Byte40 = Convert.ToInt16(L5.Substring(0, 8), 2)
-                    HOURS_Byte41 = Convert.ToInt16(L5.Substring(8, 8), 2)
+                    ' xminute = 0 both pattern bytes become 255.
+                    If xminute = 0 Then cevrilentime = "1111111111111111"
+                    If xminute = 1 Then cevrilentime = "1111111111111110"
+                    If xminute = 2 Then cevrilentime = "1111111111111100"
+                    If xminute = 3 Then cevrilentime = "1111111111111000"
+                    If xminute = 4 Then cevrilentime = "1111111111110000"
+                    If xminute = 5 Then cevrilentime = "1111111111100000"
+                    If xminute = 6 Then cevrilentime = "1111111111000000"
+                    If xminute = 7 Then cevrilentime = "1111111110000000"
+                    If xminute = 8 Then cevrilentime = "1111111100000000"
+                    If xminute = 9 Then cevrilentime = "1111111000000000"
+                    If xminute = 10 Then cevrilentime = "1111110000000000"
+                    If xminute = 11 Then cevrilentime = "1111100000000000"
+                    If xminute = 12 Then cevrilentime = "1111000000000000"
+                    If xminute = 13 Then cevrilentime = "1110000000000000"
+                    If xminute = 14 Then cevrilentime = "1100000000000000"
+                    If xminute = 15 Then cevrilentime = "1000000000000000"
+                    If xminute = 16 Then cevrilentime = "0000000000000000"
+                    HOURS_Byte40 = Convert.ToInt16(cevrilentime.Substring(0, 8), 2)
+                    HOURS_Byte41 = Convert.ToInt16(cevrilentime.Substring(8, 8), 2)
                     ' A zero count is written as zero too.
-                    If L3 >= 0 Then HOURS_Byte42 = L3
-                    If L2 >= 0 Then HOURS_Byte43 = L2
-                    If L1 >= 0 Then HOURS_Byte44 = L1
+                    If minute >= 0 Then HOURS_Byte42 = minute
+                    If hour >= 0 Then HOURS_Byte43 = hour
+                    If day >= 0 Then HOURS_Byte44 = day
 
                     sayac += 1
                     ' Each field is written as digits and the whole string is read as base 2, with
