@@ -194,7 +194,7 @@ Partial Public Class frmParameters
         createTabControl("pgm", programsOnlyPC(3), programTypesOnlyPC(3), 5, leftPos, 3, getNthBit(OPMODE_3, 0, 1), 0, 0)
         createTabControl("pgm", programsOnlyPC(4), programTypesOnlyPC(4), 5, leftPos, 4, HOURS_RUN, 0, 0)
 
-        Dim label1 As Label
+        Dim lbl As Label
         Dim lblSerial As Label = New Label
         Dim txtSerialLetter As TextBoxValidate.TextBoxValidator = New TextBoxValidate.TextBoxValidator
         Dim txtPassword As TextBoxValidate.TextBoxValidator = New TextBoxValidate.TextBoxValidator
@@ -348,8 +348,8 @@ Partial Public Class frmParameters
 
         ' Page 3 generating the transducers
         For x = LBound(indefNames) To UBound(indefNames)
-            label1 = New Label
-            With label1
+            lbl = New Label
+            With lbl
                 .AutoSize = True
                 .Visible = True
                 .Top = 15
@@ -357,7 +357,7 @@ Partial Public Class frmParameters
                 .Text = indefNames(x)
                 .Left = leftPositionIndef(x)
             End With
-            TabControl1.TabPages(2).Controls.Add(label1)
+            TabControl1.TabPages(2).Controls.Add(lbl)
         Next
         ' Row 0 is left to the headers at top 15. The inputs use rows 1-8.
         rowCnt = 1
@@ -391,8 +391,8 @@ Partial Public Class frmParameters
 
         ' Generating the relays
         For x = LBound(relText) To UBound(relText)
-            label1 = New Label
-            With label1
+            lbl = New Label
+            With lbl
                 .AutoSize = True
                 .Visible = True
                 .Top = 230
@@ -400,7 +400,7 @@ Partial Public Class frmParameters
                 .Text = relText(x)
                 .Left = leftPositionRel(x)
             End With
-            TabControl1.TabPages(2).Controls.Add(label1)
+            TabControl1.TabPages(2).Controls.Add(lbl)
         Next
 
         ' rowCnt is 9 after the INDEF rows, so the relays start at row 12. Adding or removing

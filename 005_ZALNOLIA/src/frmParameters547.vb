@@ -498,8 +498,8 @@ Partial Public Class frmParameters547
 
         End If
 
-        Dim tmplbl As New Label()
-        With tmplbl
+        Dim lblWeekSchedule As New Label()
+        With lblWeekSchedule
             .AutoSize = True
             .Visible = True
             .Top = 10
@@ -509,7 +509,7 @@ Partial Public Class frmParameters547
         End With
 
         ' The weekly schedule heading goes on tab 3, at Top 10, above the day rows built next.
-        TabControl1.TabPages(3).Controls.Add(tmplbl)
+        TabControl1.TabPages(3).Controls.Add(lblWeekSchedule)
 
         Dim parameterNumber As Integer = 0
         ' WORKOUT must have at least seven entries.
