@@ -365,11 +365,11 @@ Partial Public Class frmParameters547
             End If
 
         Next
-        ' On this tab the counter starts at &H83, not zero. The twelve text boxes from &H83 to
-        ' &H8E fill six OIL_TBL entries, alternating resistor and value. From &H8F on, they fill
-        ' TEMP_TBL the same way. For example, &H86 gives index (3 \ 2) = 1, and since 3 is odd it
+        ' On this tab the counter starts at 131, not zero. The twelve text boxes from 131 to
+        ' 142 fill six OIL_TBL entries, alternating resistor and value. From 143 on, they fill
+        ' TEMP_TBL the same way. For example, 134 gives index (3 \ 2) = 1, and since 3 is odd it
         ' sets OIL_TBL(1).Value.
-        sayac = &H83
+        sayac = 131
         For Each d In TabControl1.TabPages(4).Controls
             If d.GetType().ToString() = "System.Windows.Forms.TextBox" Then
                 ' Keeps only the last five characters, so "1234567" becomes "34567", then clamps
@@ -380,19 +380,19 @@ Partial Public Class frmParameters547
                 If Convert.ToInt64(d.Text) > 65535 Then d.Text = "65535"
                 If Convert.ToInt64(d.Text) < 0 Then d.Text = "0"
 
-                If sayac >= &H83 And sayac <= &H8E Then
+                If sayac >= 131 And sayac <= 142 Then
                     Dim indexR As Integer
-                    indexR = (sayac - &H83) \ 2
-                    If (sayac - &H83) Mod 2 = 0 Then
+                    indexR = (sayac - 131) \ 2
+                    If (sayac - 131) Mod 2 = 0 Then
                         OIL_TBL(indexR).Resistor = formatDataValueReverse(d.Text, 0)
                     Else
                         OIL_TBL(indexR).Value = formatDataValueReverse(d.Text, "x0.1")
                     End If
-                ElseIf sayac > &H8E Then
+                ElseIf sayac > 142 Then
                     Dim indexR As Integer
-                    indexR = (sayac - &H8F) \ 2
+                    indexR = (sayac - 143) \ 2
 
-                    If (sayac - &H8F) Mod 2 = 0 Then
+                    If (sayac - 143) Mod 2 = 0 Then
                         TEMP_TBL(indexR).Resistor = formatDataValueReverse(d.Text, 0)
 
                     Else
@@ -416,10 +416,10 @@ Partial Public Class frmParameters547
                 ' of a group must come one after another in control order.
                 Dim s1, s2, s3, s4, s5, s6 As String
 
-                ' The first &H30 (48) combo boxes fill INDEF(0) to INDEF(7) in groups of six. Any
+                ' The first 48 combo boxes fill INDEF(0) to INDEF(7) in groups of six. Any
                 ' combo box after that goes to RELAY_CNF, so the one at sayac 49 sets
                 ' RELAY_CNF(1).
-                If sayac < &H30 Then
+                If sayac < 48 Then
 
                     Select Case sayac Mod 6
                         Case 0
@@ -442,7 +442,7 @@ Partial Public Class frmParameters547
                             INDEF(sayac \ 6) = Convert.ToInt16(s6 & s5 & s4 & s3 & s2 & s1, 2)
                     End Select
                 Else
-                    RELAY_CNF(sayac - &H30) = cmb.SelectedIndex
+                    RELAY_CNF(sayac - 48) = cmb.SelectedIndex
                 End If
                 sayac += 1
             End If
