@@ -1,6 +1,3 @@
-Imports System.Text
-Imports System.Resources
-
 Partial Public Class frmParameters
     Inherits System.Windows.Forms.Form
 

@@ -1,8 +1,3 @@
-Imports System.CodeDom
-Imports System.IO.Ports
-Imports System.Timers
-Imports System.Media
-
 Partial Public Class frmParameters
     Inherits System.Windows.Forms.Form
 

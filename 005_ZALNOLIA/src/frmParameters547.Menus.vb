@@ -1,9 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports System.IO
-Imports System.IO.Ports
-Imports System.Drawing.Printing
-Imports System.Runtime.InteropServices
 
 Partial Public Class frmParameters547
     Inherits System.Windows.Forms.Form
