@@ -355,7 +355,7 @@ Partial Public Class frmParameters
                             ' two-digit field, so "1" becomes "01".
                             bits01 = cBIN(combo.SelectedIndex)
 
-                            bits01 = ("000" & bits01)
+                            bits01 = "000" & bits01
                             bits01 = bits01.Substring(bits01.Length - 2, 2)
 
                         Case 1
@@ -363,7 +363,7 @@ Partial Public Class frmParameters
 
                             '3 bit aldiği icin basa 0 eklendigi icin 0 itibariyle iki alinacak
 
-                            bits23 = ("000" & bits23)
+                            bits23 = "000" & bits23
                             bits23 = bits23.Substring(bits23.Length - 2, 2)
 
                         Case 2

@@ -37,7 +37,7 @@ Partial Public Class frmParameters547
                     opmode4_67 = formatDataValueReverse(d.Text, "1")
                     ' The last two characters become bits 7 and 6 of OPMODE_4. Substring throws if
                     ' the string is shorter than two characters.
-                    cevrilen1Opmode4_67 = (LongToBinary(opmode4_67, True))
+                    cevrilen1Opmode4_67 = LongToBinary(opmode4_67, True)
                     cevrilen2Opmode4_67 = cevrilen1Opmode4_67.Substring(cevrilen1Opmode4_67.Length - 2, 2)
                     sayac += 1
                 ElseIf sayac = 4 Then
