@@ -188,7 +188,7 @@ Partial Class frmMain
         btnParamSettings.BackgroundImage = Nothing
         btnParamSettings.Font = Nothing
         btnParamSettings.Name = "btnParamSettings"
-        AddHandler btnParamSettings.Click, AddressOf Me.Button2_Click
+        AddHandler btnParamSettings.Click, AddressOf Me.btnParamSettings_Click
         '
         'txtDurum
         '

@@ -436,7 +436,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub btnDownloadParameters_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWritetoDevice.Click
+    Private Sub btnWritetoDevice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWritetoDevice.Click
         If isDeviceConnected = True Then
             writeParameters()
         End If
@@ -592,7 +592,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub btnParamSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnParamSettings2.Click
+    Private Sub btnParamSettings2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnParamSettings2.Click
         showParameterWindow()
     End Sub
 

@@ -44,7 +44,7 @@ Partial Public Class frmMain
         End If
 
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnParamSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         System.GC.Collect()
         Call showParameterWindow()
