@@ -12,11 +12,10 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub updateGaugeParameters(ByVal fileToUpdate As String)
         Dim fileTempWritingName = "Temp\temp.xml"
-        Dim fileHeadName = "TEMP\J89Y01A.xml"
-        Dim XMLfile As String = fileToUpdate
-        Dim TempNewParamsFilename As String = fileToUpdate & ".old"
+        Dim newDefinitionsFile = "TEMP\J89Y01A.xml"
+        Dim oldFileName As String = fileToUpdate & ".old"
         Try
-            If Not File.Exists(fileHeadName) Then Exit Sub
+            If Not File.Exists(newDefinitionsFile) Then Exit Sub
             If Not GaugeAcik Then txtStatus.Text = "Database is being updated" & vbNewLine & txtStatus.Text
 
             ' File.OpenWrite does not truncate, so the old temp file is deleted first; otherwise a
@@ -25,10 +24,10 @@ Partial Public Class frmMain
                 File.Delete(fileTempWritingName)
             End If
 
-            Dim gaugeDefReader As New StreamReader(fileHeadName)
-            Dim dbReader As New StreamReader(XMLfile)
-            Dim streamWriter As Stream = File.OpenWrite(fileTempWritingName)
-            Dim fileWriter As New StreamWriter(streamWriter)
+            Dim gaugeDefReader As New StreamReader(newDefinitionsFile)
+            Dim dbReader As New StreamReader(fileToUpdate)
+            Dim tempStream As Stream = File.OpenWrite(fileTempWritingName)
+            Dim fileWriter As New StreamWriter(tempStream)
 
             Dim readLine As String = ""
             Dim dbLine As String = ""
@@ -42,7 +41,7 @@ Partial Public Class frmMain
 
 
             Dim copyThisGauge As Boolean = False
-            Dim subGaugeCounter As Boolean = False
+            Dim collectingNewGauge As Boolean = False
             While readLine IsNot Nothing
 
                 readLine = readLine.Trim()
@@ -58,16 +57,16 @@ Partial Public Class frmMain
                 If IsNothing(dbLine) = False Then dbLine = dbLine.Trim() Else dbLine = ""
 
                 ' Inside a matched gauge the local line is written, which keeps local settings;
-                ' while subGaugeCounter is set the new file's line is written instead. At the
+                ' while collectingNewGauge is set the new file's line is written instead. At the
                 ' closing tag the flags are cleared first, so that line comes from the local file.
                 If copyThisGauge Then
 
                     If gaugeEnd(readLine) Then
                         copyThisGauge = False
-                        If subGaugeCounter Then subGaugeCounter = False
+                        If collectingNewGauge Then collectingNewGauge = False
                     End If
 
-                    If subGaugeCounter Then
+                    If collectingNewGauge Then
                         fileWriter.WriteLine(readLine)
                     Else
                         fileWriter.WriteLine(dbLine)
@@ -80,7 +79,7 @@ Partial Public Class frmMain
 
                     ' Entered on a gauge's opening line, or on every line while a gauge missing
                     ' from the local file is being collected.
-                    If gaugeBeginning(readLine) = True Or subGaugeCounter Then
+                    If gaugeBeginning(readLine) = True Or collectingNewGauge Then
                         ' readLine: new database
                         ' dbLine: current local database, this is the one we want to replace with readLine
 
@@ -89,7 +88,7 @@ Partial Public Class frmMain
 
                             ' While collecting, an empty dbLine means the local file has ended, so
                             ' no blank line is written.
-                            If subGaugeCounter = False Or dbLine <> "" Then fileWriter.WriteLine(dbLine)
+                            If collectingNewGauge = False Or dbLine <> "" Then fileWriter.WriteLine(dbLine)
 
                             readLine = gaugeDefReader.ReadLine()
                             dbLine = dbReader.ReadLine()
@@ -107,7 +106,7 @@ Partial Public Class frmMain
                                     tempLine = tempLine & readLine
                                 End If
 
-                                If subGaugeCounter Then subGaugeCounter = False
+                                If collectingNewGauge Then collectingNewGauge = False
                                 fileWriter.WriteLine(tempLine)
                                 tempLine = ""
                                 readLine = gaugeDefReader.ReadLine()
@@ -124,7 +123,7 @@ Partial Public Class frmMain
 
                                 readLine = gaugeDefReader.ReadLine()
 
-                                subGaugeCounter = True
+                                collectingNewGauge = True
 
                             End If
 
@@ -152,7 +151,7 @@ Partial Public Class frmMain
             fileWriter.Close()
 
             '----------------------------------------------------------------------------------------------------------------------
-            Dim reader1 As StreamReader = File.OpenText(fileHeadName)
+            Dim reader1 As StreamReader = File.OpenText(newDefinitionsFile)
             Dim allGaugesInNewDatabase As String = reader1.ReadToEnd()
             reader1.Close()
 
@@ -194,7 +193,7 @@ Partial Public Class frmMain
             Next counter
 
             Dim ds As DataSet = New DataSet()
-            ds.ReadXml("TEMP\J89Y01A.xml")
+            ds.ReadXml(newDefinitionsFile)
             Dim objDataTable As DataTable = ds.Tables("parameters")
             Dim strFilter As String = ""
             Dim rows() As DataRow = objDataTable.Select(strFilter)
@@ -321,10 +320,10 @@ Partial Public Class frmMain
             ds3 = Nothing
 
             ' Delete the old file and move current database file to the old one !!!
-            If File.Exists(TempNewParamsFilename) Then
-                File.Delete(TempNewParamsFilename)
+            If File.Exists(oldFileName) Then
+                File.Delete(oldFileName)
             End If
-            File.Move(XMLfile, XMLfile & ".old")
+            File.Move(fileToUpdate, oldFileName)
             File.Move(fileTempWritingName, fileToUpdate)
 
             If Not GaugeAcik Then txtStatus.Text = "Database update finished!" & vbNewLine & txtStatus.Text
