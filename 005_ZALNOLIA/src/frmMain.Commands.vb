@@ -362,7 +362,6 @@ Partial Public Class frmMain
     ''' exist.
     ''' </summary>
     Private Function getNewDatabaseVersion() As String
-        getNewDatabaseVersion = Nothing
         Try
 
             getNewDatabaseVersion = 0
@@ -453,9 +452,6 @@ Partial Public Class frmMain
     Private Sub MenuItem38_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem38.Click
         Dim about_win As New frmAbout()
         about_win.ShowDialog()
-    End Sub
-
-    Private Sub ButtonXXXXXX()
     End Sub
 
     Private Sub btnConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConnect.Click
@@ -656,12 +652,12 @@ Partial Public Class frmMain
         System.Diagnostics.Process.Start("DKG307.HLP")
     End Sub
     Private Sub tmrLogXML_Elapsed(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs)
-        If (File.Exists("reports/report.txt")) Then
-            Dim info As New FileInfo("reports/report.txt")
+        If (File.Exists(reportFile)) Then
+            Dim info As New FileInfo(reportFile)
             ' FileInfo caches Length, so a new FileInfo is made each pass to see the current size.
             ' The loop blocks until the report file is no larger than maxDataSize.
             While (info.Length > maxDataSize)
-                info = New FileInfo("reports/report.txt")
+                info = New FileInfo(reportFile)
             End While
             info = Nothing
         End If
@@ -694,11 +690,11 @@ Partial Public Class frmMain
     ByVal FullPath As String, _
     Optional ByVal ErrInfo As String = "") As Boolean
         Dim bAns = False
-        Dim objReader As StreamWriter
+        Dim objWriter As StreamWriter
         Try
-            objReader = New StreamWriter(FullPath)
-            objReader.Write(strData)
-            objReader.Close()
+            objWriter = New StreamWriter(FullPath)
+            objWriter.Write(strData)
+            objWriter.Close()
 
             bAns = True
         Catch ex As Exception
@@ -880,9 +876,7 @@ Partial Public Class frmMain
     ''' Sends flashCommand as a 307 memory write and returns "1" in every case.
     ''' </summary>
     Function updateStatus(ByVal flashCommand As String, ByVal flashArgs As String) As String
-        Dim FlashSTR_307 As String = flashCommand
-        SendMessage(messageTypes.message_307_memory_write, FlashSTR_307)
-        Dim FlashSTR_307_CNT As String = 1
-        Return FlashSTR_307_CNT
+        SendMessage(messageTypes.message_307_memory_write, flashCommand)
+        Return "1"
     End Function
 End Class
