@@ -9,11 +9,6 @@ Imports System.Xml
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-
-#End Region
-
 #Region " Code Behind the GUI "
 
     Private Sub btnModem_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnModem.CheckedChanged
@@ -201,31 +196,31 @@ Partial Public Class frmMain
                     If (chooseDevice <> "527") And (chooseDevice <> "537") And (chooseDevice <> "547") Then
                         ' The frame is 13 bytes: command, node, lastData, nine payload bytes and
                         ' one checksum byte.
-                        Dim receive(8) As Byte
+                        Dim payload(8) As Byte
                         Dim command, node, lastData, crcByte As Byte
                         Dim crc, index As Integer
-                        command = CByte(&HAA)
-                        node = CByte(9)
-                        lastData = CByte(2)
+                        command = SOM
+                        node = 9
+                        lastData = 2
                         Call sendData(command)
                         Call sendData(node)
                         Call sendData(lastData)
                         ' The checksum is the byte sum of every byte sent before it.
                         crc = command + node + lastData
 
-                        receive(0) = CByte(&H81)
-                        receive(1) = CByte(&H0)
-                        receive(2) = CByte(&H0)
-                        receive(3) = CByte(&H0)
-                        receive(4) = CByte(&H0)
-                        receive(5) = CByte(&H0)
-                        receive(6) = CByte(&H0)
-                        receive(7) = CByte(&H0)
-                        receive(8) = CByte(&H0)
+                        payload(0) = &H81
+                        payload(1) = &H0
+                        payload(2) = &H0
+                        payload(3) = &H0
+                        payload(4) = &H0
+                        payload(5) = &H0
+                        payload(6) = &H0
+                        payload(7) = &H0
+                        payload(8) = &H0
 
                         For index = 0 To 8
-                            Call sendData(CByte(receive(index)))
-                            crc = crc + CByte(receive(index))
+                            Call sendData(payload(index))
+                            crc = crc + payload(index)
                         Next
                         ' Keeps the low byte of the sum, the same as crc Mod 256. For example, 170
                         ' + 9 + 2 + 129 = 310 = &H136, so the byte sent is &H36 (54).
@@ -327,7 +322,7 @@ Partial Public Class frmMain
                 If yil.Length = 1 Then yil = "0" & yil
                 Dim dosyaYolu As String = Application.StartupPath & "\reports\OUTGOING\OG" & yil & ay & gun & ".xml"
                 If System.IO.File.Exists(dosyaYolu) = True Then
-                    Document.Load(Application.StartupPath & "\reports\OUTGOING\OG" & yil & ay & gun & ".xml")
+                    Document.Load(dosyaYolu)
                 Else
                     MsgBox(LocRM.GetString("FileNotFound"))
                     Exit Sub
@@ -420,7 +415,7 @@ Partial Public Class frmMain
                 Dim dosyaYolu As String = Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yil & ay & gun & ".xml"
 
                 If System.IO.File.Exists(dosyaYolu) = True Then
-                    Document.Load(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yil & ay & gun & ".xml")
+                    Document.Load(dosyaYolu)
                 Else
                     MsgBox(LocRM.GetString("FileNotFound"))
                     Exit Sub
@@ -438,7 +433,7 @@ Partial Public Class frmMain
                 Dim dosyaYolu As String = Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yil & ay & gun & ".xml"
 
                 If System.IO.File.Exists(dosyaYolu) = True Then
-                    Document.Load(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yil & ay & gun & ".xml")
+                    Document.Load(dosyaYolu)
                 Else
                     MsgBox(LocRM.GetString("FileNotFound"))
                     Exit Sub
