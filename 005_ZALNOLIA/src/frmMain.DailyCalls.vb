@@ -43,16 +43,16 @@ Partial Public Class frmMain
             Dim dakikaClock As String
             Dim index As Integer
 
-            Dim dsBaseListTR As System.Data.DataSet
+            Dim dsSettings As System.Data.DataSet
 
             Dim y As Integer
 
             Dim systemLang As String
 
 
-            Dim foundRowsBaseList() As DataRow
-            Dim foundRowBaseList As DataRow
-            Dim dtBaseList As DataTable
+            Dim settingsRows() As DataRow
+            Dim settingsRow As DataRow
+            Dim dtSettings As DataTable
 
             Dim sSearchString1 As String
 
@@ -363,7 +363,7 @@ Partial Public Class frmMain
 
             If callModemsTimeOut = 12 Then
 
-                dsBaseListTR = New DataSet
+                dsSettings = New DataSet
 
                 If IO.File.Exists(Application.StartupPath & "\J33Y01A.xml") Then
 
@@ -371,7 +371,7 @@ Partial Public Class frmMain
                     ' it succeeds.
                     For y = 0 To 5
 
-                        dsBaseListTR.ReadXml(Application.StartupPath & "\J33Y01A.xml")
+                        dsSettings.ReadXml(Application.StartupPath & "\J33Y01A.xml")
 
                         If IO.File.Exists(Application.StartupPath & "\J33Y01A.xml") = True Then
                             Exit For
@@ -381,25 +381,25 @@ Partial Public Class frmMain
 
                     Next y
 
-                    dtBaseList = dsBaseListTR.Tables(1)
+                    dtSettings = dsSettings.Tables(1)
                     sSearchString1 = "1=1"
 
 
-                    foundRowsBaseList = dtBaseList.Select(sSearchString1)
+                    settingsRows = dtSettings.Select(sSearchString1)
 
-                    If foundRowsBaseList.Length >= 1 Then
+                    If settingsRows.Length >= 1 Then
 
                         ' Every row in Tables(1) is visited and the last one's "language" wins.
-                        For Each foundRowBaseList In foundRowsBaseList
+                        For Each settingsRow In settingsRows
 
-                            systemLang = foundRowBaseList.Item("language")
+                            systemLang = settingsRow.Item("language")
 
                         Next
 
                     End If
 
-                    dsBaseListTR.Clear()
-                    dsBaseListTR = Nothing
+                    dsSettings.Clear()
+                    dsSettings = Nothing
 
 
                 End If
@@ -533,7 +533,6 @@ Partial Public Class frmMain
                 Next
                 sr.Close()
 
-2:
             End If
 
             ' Hangs up and advances even if no report was written, so a site that never answers
