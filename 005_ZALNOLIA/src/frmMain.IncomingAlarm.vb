@@ -13,9 +13,6 @@ Partial Public Class frmMain
 
 
 
-#Region "Control Declarations"
-#End Region
-
     Private Sub btnTamam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTamam.Click
         Try
             Dim pubAciklama As Boolean
@@ -28,7 +25,7 @@ Partial Public Class frmMain
             Dim pubGSM1, pubGSM2, pubGSM3 As Boolean
             Dim idx As Integer
             Dim pubSehir As Boolean
-            Dim pubSaveGokKuf As Boolean
+            Dim pubSaveAll As Boolean
             Dim XMLSET As System.Data.DataSet
             XMLSET = New System.Data.DataSet
             XMLSET.ReadXml(Application.StartupPath & "\BASELIST.xml")
@@ -67,10 +64,10 @@ Partial Public Class frmMain
             End If
             If pubSehir And pubAlan And pubSeri And pubTel And pubModel And pubKurulus And pubSantral And pubAciklama And pubGSM1 And pubGSM2 Then
                 If pubGSM3 Then
-                    pubSaveGokKuf = True
+                    pubSaveAll = True
                 End If
             End If
-            If pubSaveGokKuf Then
+            If pubSaveAll Then
                 If XMLSET.Tables(0).Rows.Count > 0 Then
 
 
@@ -146,14 +143,13 @@ Partial Public Class frmMain
 
         Dim pointer As Integer
 
-        Dim dakikaBugun As String = ""
+        Dim ayBugun As String = ""
         Dim saatBugun As String
-        Dim ayBugun As String
+        Dim gunBugun As String
         Dim yilBugun As String
         Dim arananIndis As Integer
-        Dim milis As String
+        Dim dakikaBugun As String
         Dim buffReceive As System.Data.DataSet
-        Dim siteID As String
         Dim mydoc As XmlDocument
         Dim childnode As XmlNode
         Dim mynode As XmlElement
@@ -161,14 +157,11 @@ Partial Public Class frmMain
 
         Dim timeNode As XmlNode
         Dim idx As Integer
-        Dim cksm1 As Byte
         Dim cksm2 As Byte
-        Dim Count As Integer
-        Dim arananGSM As Integer
 
 
         Dim modemAyarlari As System.Data.DataSet
-        Dim txtScript As String
+        Dim rowSiteID As String
 
         If mainSettings.chkAudibleWarning.Checked Then
             Select Case receiveModemTimeOut Mod 2
@@ -194,25 +187,25 @@ Partial Public Class frmMain
 
             If (receiveModemTimeOut - ilerlePointer) = 9 And stepstate = 1 Then
 
-                ayBugun = Now.Day.ToString
-                dakikaBugun = Now.Month.ToString
+                gunBugun = Now.Day.ToString
+                ayBugun = Now.Month.ToString
                 yilBugun = Now.Year.ToString
+                If gunBugun.Length = 1 Then
+                    gunBugun = "0" & gunBugun
+                End If
                 If ayBugun.Length = 1 Then
                     ayBugun = "0" & ayBugun
-                End If
-                If dakikaBugun.Length = 1 Then
-                    dakikaBugun = "0" & dakikaBugun
                 End If
                 If yilBugun.Length = 1 Then
                     yilBugun = "0" & yilBugun
                 End If
                 saatBugun = Now.Hour.ToString
-                milis = Now.Minute.ToString
+                dakikaBugun = Now.Minute.ToString
                 If saatBugun.Length = 1 Then
                     saatBugun = "0" & saatBugun
                 End If
-                If milis.Length = 1 Then
-                    milis = "0" & milis
+                If dakikaBugun.Length = 1 Then
+                    dakikaBugun = "0" & dakikaBugun
                 End If
 
                 buffReceive = New System.Data.DataSet
@@ -223,7 +216,7 @@ Partial Public Class frmMain
                     SIID = SIID.Trim()
                 End If
 
-                If System.IO.File.Exists(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yilBugun & dakikaBugun & ayBugun & ".xml") = False Then
+                If System.IO.File.Exists(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yilBugun & ayBugun & gunBugun & ".xml") = False Then
 over:
                     mynode = mydoc.CreateElement("cdata")
                     mynode.SetAttribute("id", pointer + 1)
@@ -238,7 +231,7 @@ over:
 
 
                     timeNode = mydoc.CreateNode("element", "time", "")
-                    timeNode.InnerText = saatBugun & ":" & milis
+                    timeNode.InnerText = saatBugun & ":" & dakikaBugun
                     mynode.AppendChild(timeNode)
 
                     childnode = mydoc.CreateNode("element", "alarmData", "")
@@ -249,10 +242,10 @@ over:
                     mynode.AppendChild(childnode)
 
                     mydoc.DocumentElement.AppendChild(mynode)
-                    mydoc.Save(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yilBugun & dakikaBugun & ayBugun & ".xml")
-                    WriteMessage(SIID & "  " & saatBugun & ":" & milis & "    " & alarmString, True)
+                    mydoc.Save(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yilBugun & ayBugun & gunBugun & ".xml")
+                    WriteMessage(SIID & "  " & saatBugun & ":" & dakikaBugun & "    " & alarmString, True)
                 Else
-                    buffReceive.ReadXml(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yilBugun & dakikaBugun & ayBugun & ".xml")
+                    buffReceive.ReadXml(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yilBugun & ayBugun & gunBugun & ".xml")
                     If buffReceive.Tables(0).Rows.Count > 0 Then
 
                         For idx = 0 To buffReceive.Tables(0).Rows.Count - 1
@@ -261,7 +254,7 @@ over:
                             End If
                         Next
 
-                        mydoc.Load(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yilBugun & dakikaBugun & ayBugun & ".xml")
+                        mydoc.Load(Application.StartupPath & "\Reports\INCOMING\RECEIVE" & yilBugun & ayBugun & gunBugun & ".xml")
 
                         buffReceive.Clear()
                         buffReceive = Nothing
@@ -284,7 +277,7 @@ over:
                 Dim sumss As Integer
 
                 ReDim cmnd(8)
-                cmnd1 = 170
+                cmnd1 = SOM
                 cmnd2 = 1
                 cmnd3 = 255
                 fnss = 253
@@ -336,20 +329,20 @@ over:
 
                 If modemAyarlari.Tables(0).Rows.Count > 0 Then
                     If modemAyarlari.Tables(0).Rows.Count = 1 Then
-                        txtScript = modemAyarlari.Tables(0).Rows(0).Item("siteID").ToString
-                        SIID = SIID.Trim(CType("""", Char))
-                        txtScript = txtScript.Trim(CType("""", Char))
-                        If StrComp(txtScript, SIID) = 0 Then
+                        rowSiteID = modemAyarlari.Tables(0).Rows(0).Item("siteID").ToString
+                        SIID = SIID.Trim(""""c)
+                        rowSiteID = rowSiteID.Trim(""""c)
+                        If StrComp(rowSiteID, SIID) = 0 Then
                             arananIndis = 0
                         Else
                             arananIndis = -50
                         End If
                     ElseIf modemAyarlari.Tables(0).Rows.Count > 1 Then
                         For idx = 0 To modemAyarlari.Tables(0).Rows.Count - 1
-                            txtScript = modemAyarlari.Tables(0).Rows(idx).Item("siteID").ToString
-                            SIID = SIID.Trim(CType("""", Char))
-                            txtScript = txtScript.Trim(CType("""", Char))
-                            If StrComp(txtScript, SIID) = 0 Then
+                            rowSiteID = modemAyarlari.Tables(0).Rows(idx).Item("siteID").ToString
+                            SIID = SIID.Trim(""""c)
+                            rowSiteID = rowSiteID.Trim(""""c)
+                            If StrComp(rowSiteID, SIID) = 0 Then
                                 arananIndis = idx
                                 Exit For
                             Else
@@ -361,7 +354,7 @@ over:
                     arananIndis = -50
                 End If
 
-                Dim SI() As Char = {CType(" ", Char), CType(",", Char), CType("@", Char), CType(".", Char), CType("^", Char)}
+                Dim SI() As Char = {" "c, ","c, "@"c, "."c, "^"c}
 
                 If arananIndis <> -50 Then
                     If useSameGSM = 1 Then  ' SERI/RS232
@@ -496,10 +489,10 @@ over:
 
     Private Sub tmrLogXML_Elapsed1(ByVal sender As Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmrLogXML.Elapsed
 
-        If System.IO.File.Exists("reports/report.txt") Then
+        If System.IO.File.Exists(reportFile) Then
             Dim info As FileInfo
             While True
-                info = New FileInfo("reports/report.txt")
+                info = New FileInfo(reportFile)
                 If info.Length > maxDataSize Then
                     Call reduceReportFileSize()
                 Else
