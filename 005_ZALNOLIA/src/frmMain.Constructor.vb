@@ -18,28 +18,28 @@ Partial Public Class frmMain
     ''' Split keeps empty fields and leading spaces, so every list yields eight entries in a fixed
     ''' order. The array index is the lookup key, so entries must not be dropped or reordered.
     ''' </summary>
-    Private splitter1 As String() = Split("Low Oil Press. Switch,High Temp. Switch,Low Coolant Level,Battery Charger Fail,Emergency Stop,Spare-1 Input,Spare-2 Input,Low Fuel Level Switch", ",")
+    Private alarmListEN547_0 As String() = Split(AlarmsEN547_0, ",")
     ''' <summary>
     ''' These initializers run before the constructor body; they can use the constants declared
     ''' below because constants are fixed at compile time.
     ''' </summary>
-    Private splitter2 As String() = Split(AlarmsEN547_1, ",")
-    Private splitter3 As String() = Split(AlarmsEN547_2, ",")
-    Private splitter4 As String() = Split("Low Oil Press. Switch,High Temp. Switch,Low Coolant Level,Battery Charger Fail,Emergency Stop,Spare-1 Input,Spare-2 Input,Low Fuel Level Switch", ",")
-    Private splitter5 As String() = Split(LoadDumpEN547_1, ",")
-    Private splitter6 As String() = Split(LoadDumpEN547_2, ",")
-    Private splitter7 As String() = Split("Low Oil Press. Switch,High Temp. Switch,Low Coolant Level,Battery Charger Fail,Emergency Stop,Spare-1 Input,Spare-2 Input,Low Fuel Level Switch", ",")
-    Private splitter8 As String() = Split(ShutDownEN547_1, ",")
-    Private splitter9 As String() = Split(ShutDownEN547_2, ",")
-    Private splitter10 As String() = Split("Düşük Yağ Bas. Kontak, Aşırı Hararet Kontak, Düşük Su Seviye Kontak,Redresor Arıza,Acil Stop,Yedek-1 Arıza,Yedek-2 Arıza,Düşük Yakıt Sev.Kont.", ",")
-    Private splitter11 As String() = Split(AlarmsTR547_1, ",")
-    Private splitter12 As String() = Split(AlarmsTR547_2, ",")
-    Private splitter13 As String() = Split("Düşük Yağ Bas. Kontak, Aşırı Hararet Kontak, Düşük Su Seviye Kontak,Redresor Arıza,Acil Stop,Yedek-1 Arıza,Yedek-2 Arıza,Düşük Yakıt Sev.Kont.", ",")
-    Private splitter14 As String() = Split(LoadDumpTR547_1, ",")
-    Private splitter15 As String() = Split(LoadDumpTR547_2, ",")
-    Private splitter16 As String() = Split("Düşük Yağ Bas. Kontak, Aşırı Hararet Kontak, Düşük Su Seviye Kontak,Redresor Arıza,Acil Stop,Yedek-1 Arıza,Yedek-2 Arıza,Düşük Yakıt Sev.Kont.", ",")
-    Private splitter17 As String() = Split(ShutDownTR547_1, ",")
-    Private splitter18 As String() = Split(ShutDownTR547_2, ",")
+    Private alarmListEN547_1 As String() = Split(AlarmsEN547_1, ",")
+    Private alarmListEN547_2 As String() = Split(AlarmsEN547_2, ",")
+    Private loadDumpListEN547_0 As String() = Split(LoadDumpEN547_0, ",")
+    Private loadDumpListEN547_1 As String() = Split(LoadDumpEN547_1, ",")
+    Private loadDumpListEN547_2 As String() = Split(LoadDumpEN547_2, ",")
+    Private shutDownListEN547_0 As String() = Split(ShutDownEN547_0, ",")
+    Private shutDownListEN547_1 As String() = Split(ShutDownEN547_1, ",")
+    Private shutDownListEN547_2 As String() = Split(ShutDownEN547_2, ",")
+    Private alarmListTR547_0 As String() = Split(AlarmsTR547_0, ",")
+    Private alarmListTR547_1 As String() = Split(AlarmsTR547_1, ",")
+    Private alarmListTR547_2 As String() = Split(AlarmsTR547_2, ",")
+    Private loadDumpListTR547_0 As String() = Split(LoadDumpTR547_0, ",")
+    Private loadDumpListTR547_1 As String() = Split(LoadDumpTR547_1, ",")
+    Private loadDumpListTR547_2 As String() = Split(LoadDumpTR547_2, ",")
+    Private shutDownListTR547_0 As String() = Split(ShutDownTR547_0, ",")
+    Private shutDownListTR547_1 As String() = Split(ShutDownTR547_1, ",")
+    Private shutDownListTR547_2 As String() = Split(ShutDownTR547_2, ",")
 
     ''' <summary>
     ''' VB bounds are inclusive, so each buffer holds 201 bytes, indexed 0 to 200.

@@ -394,63 +394,63 @@ Partial Public Class frmMain
                     ' Exit For reports only the first set bit with the lowest c for each byte,
                     ' even when several bits are set.
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "WARNING: " & splitter1(c) & ","
+                        alarmString = alarmString & "WARNING: " & alarmListEN547_0(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 2 And Type = "Alarm" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "WARNING: " & splitter2(c) & ","
+                        alarmString = alarmString & "WARNING: " & alarmListEN547_1(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 3 And Type = "Alarm" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "WARNING: " & splitter3(c) & ","
+                        alarmString = alarmString & "WARNING: " & alarmListEN547_2(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 1 And Type = "Loaddump" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "LOADDUMP ALARM: " & splitter4(c) & ","
+                        alarmString = alarmString & "LOADDUMP ALARM: " & loadDumpListEN547_0(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 2 And Type = "Loaddump" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "LOADDUMP ALARM: " & splitter5(c) & ","
+                        alarmString = alarmString & "LOADDUMP ALARM: " & loadDumpListEN547_1(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 3 And Type = "Loaddump" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "LOADDUMP ALARM: " & splitter6(c) & ","
+                        alarmString = alarmString & "LOADDUMP ALARM: " & loadDumpListEN547_2(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 1 And Type = "Shutdown" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "SHUTDOWN ALARM: " & splitter7(c) & ","
+                        alarmString = alarmString & "SHUTDOWN ALARM: " & shutDownListEN547_0(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 2 And Type = "Shutdown" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "SHUTDOWN ALARM: " & splitter8(c) & ","
+                        alarmString = alarmString & "SHUTDOWN ALARM: " & shutDownListEN547_1(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 3 And Type = "Shutdown" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "SHUTDOWN ALARM: " & splitter9(c) & ","
+                        alarmString = alarmString & "SHUTDOWN ALARM: " & shutDownListEN547_2(c) & ","
                         Exit For
                     End If
                 Next
@@ -459,63 +459,63 @@ Partial Public Class frmMain
             If index = 1 And Type = "Alarm" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "UYARI: " & splitter10(c) & ","
+                        alarmString = alarmString & "UYARI: " & alarmListTR547_0(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 2 And Type = "Alarm" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "UYARI: " & splitter11(c) & ","
+                        alarmString = alarmString & "UYARI: " & alarmListTR547_1(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 3 And Type = "Alarm" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "UYARI: " & splitter12(c) & ","
+                        alarmString = alarmString & "UYARI: " & alarmListTR547_2(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 1 And Type = "Loaddump" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "YÜK ATMA: " & splitter13(c) & ","
+                        alarmString = alarmString & "YÜK ATMA: " & loadDumpListTR547_0(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 2 And Type = "Loaddump" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "YÜK ATMA: " & splitter14(c) & ","
+                        alarmString = alarmString & "YÜK ATMA: " & loadDumpListTR547_1(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 3 And Type = "Loaddump" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "YÜK ATMA: " & splitter15(c) & ","
+                        alarmString = alarmString & "YÜK ATMA: " & loadDumpListTR547_2(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 1 And Type = "Shutdown" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "STOP ALARMI: " & splitter16(c) & ","
+                        alarmString = alarmString & "STOP ALARMI: " & shutDownListTR547_0(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 2 And Type = "Shutdown" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "STOP ALARMI: " & splitter17(c) & ","
+                        alarmString = alarmString & "STOP ALARMI: " & shutDownListTR547_1(c) & ","
                         Exit For
                     End If
                 Next
             ElseIf index = 3 And Type = "Shutdown" Then
                 For c = 0 To 7
                     If ss.Substring(c, 1) = 1 Then
-                        alarmString = alarmString & "STOP ALARMI: " & splitter18(c) & ","
+                        alarmString = alarmString & "STOP ALARMI: " & shutDownListTR547_2(c) & ","
                         Exit For
                     End If
                 Next
