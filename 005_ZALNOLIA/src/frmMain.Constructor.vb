@@ -68,23 +68,23 @@ Partial Public Class frmMain
         ' tr-TR values plus the changes below.
         Dim culture As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("tr-TR", False)
 
-        Dim foo2 As System.Globalization.CultureInfo
-        foo2 = CType(culture.Clone, System.Globalization.CultureInfo)
-        foo2.DateTimeFormat.AMDesignator = "AM"
-        foo2.DateTimeFormat.PMDesignator = "PM"
+        Dim formatCulture As System.Globalization.CultureInfo
+        formatCulture = CType(culture.Clone, System.Globalization.CultureInfo)
+        formatCulture.DateTimeFormat.AMDesignator = "AM"
+        formatCulture.DateTimeFormat.PMDesignator = "PM"
 
-        foo2.NumberFormat.NumberDecimalSeparator = "."
-        foo2.NumberFormat.NumberDecimalSeparator = ","
+        formatCulture.NumberFormat.NumberDecimalSeparator = "."
+        formatCulture.NumberFormat.NumberDecimalSeparator = ","
 
 
         ' The "/" in a pattern is replaced by the culture's date separator, not printed literally.
-        foo2.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
+        formatCulture.DateTimeFormat.ShortDatePattern = "dd/MM/yyyy"
         ' "hh" is the 12-hour clock, so 14:05:09 is shown as 02:05:09.
-        foo2.DateTimeFormat.ShortTimePattern = "hh:mm:ss"
+        formatCulture.DateTimeFormat.ShortTimePattern = "hh:mm:ss"
 
         ' This sets formatting for this thread only; the UI language is chosen separately from the
         ' registry below.
-        System.Threading.Thread.CurrentThread.CurrentCulture = foo2
+        System.Threading.Thread.CurrentThread.CurrentCulture = formatCulture
 
         ' ModuleName includes the extension, for example "app.exe", while GetProcessesByName
         ' expects the bare name "app".
