@@ -230,14 +230,14 @@ Partial Public Class frmMain
                     If tms_length > 0 Then SerialPortOne.Read(data, 0, tms_length)
                     For Index = 0 To (tms_length - 1)
                         Application.DoEvents()
-                        recieveHandler = data(Index)
+                        receivedByte = data(Index)
 
-                        Log("-" & Hex(recieveHandler))
+                        Log("-" & Hex(receivedByte))
 
                         ' The byte is stored before the room check. When inwpt has caught up with
                         ' inrpt it is not advanced, so each further byte lands in that same slot
                         ' until the reader moves on.
-                        inbuf(inwpt) = recieveHandler
+                        inbuf(inwpt) = receivedByte
 
                         If inwpt <> inrpt Then
                             inwpt = inwpt + 1
@@ -246,7 +246,7 @@ Partial Public Class frmMain
                                 ' 9 give "170|9|". They are sent each time inwpt reaches a
                                 ' multiple of 416, and anything left over waits for the next
                                 ' multiple.
-                                data_to_transfer = data_to_transfer & recieveHandler & "|"
+                                data_to_transfer = data_to_transfer & receivedByte & "|"
                                 If inwpt Mod 416 = 0 Then
                                     writeServerData(serverId, data_to_transfer, False)
                                     data_to_transfer = ""

@@ -82,7 +82,7 @@ Partial Public Class frmMain
     Dim failCnt As Integer
     Dim totalFail As Integer
     Dim display As Boolean
-    Dim recieveHandler As Byte
+    Dim receivedByte As Byte
     Dim denemeHandler As Byte
     ''' <summary>
     ''' StreamWriter buffers its output, so log text still in the buffer is lost unless sLog is
