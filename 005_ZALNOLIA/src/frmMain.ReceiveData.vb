@@ -227,7 +227,7 @@ Partial Public Class frmMain
                 'state machine
                 Select Case state
                     Case 0
-                        If d = 170 Then
+                        If d = SOM Then
                             cs = d
                             state = 1
                         End If

@@ -274,7 +274,7 @@ Partial Public Class frmMain
                         Dim commandBuf(8) As Byte
                         Dim dataCmd, dataDest, checksum As Byte
                         Dim i, j, toplam As Integer
-                        dataCmd = 170
+                        dataCmd = SOM
                         dataDest = 9
                         checksum = 2
 
@@ -317,7 +317,7 @@ Partial Public Class frmMain
                         Dim commandBuf(8) As Byte
                         Dim dataCmd, dataDest, checksum As Byte
                         Dim i, j, toplam As Integer
-                        dataCmd = 170
+                        dataCmd = SOM
                         dataDest = 9
                         checksum = 2
 
@@ -569,7 +569,7 @@ Partial Public Class frmMain
                 Case messageTypes.message_307_memory_read
                     dataCmd = 9
                     data = 2
-                    toplam = CByte(dataCmd + 170) + data
+                    toplam = CByte(dataCmd + SOM) + data
                     If chooseDevice = "527" Or chooseDevice = "537" Or chooseDevice = "547" Then
                         For i = 1 To 8
                             ' Part n maps to eeprom bytes 8n to 8n+7, e.g. partNo 3 copies bytes
@@ -582,7 +582,7 @@ Partial Public Class frmMain
                         Next
                     End If
 
-                    sendData(170)       'output START pattern
+                    sendData(SOM)       'output START pattern
 
                     sendData(dataCmd)   'DATA CMD     = 9
 
@@ -603,7 +603,7 @@ Partial Public Class frmMain
                 Case messageTypes.message_307_memory_write
                     dataCmd = 9
                     data = 3
-                    toplam = CByte(dataCmd + 170) + data
+                    toplam = CByte(dataCmd + SOM) + data
                     ' Parts 0 to 127 carry eeprom contents, 128 carries the clock from systemRTC
                     ' and 129 carries a run-mode command.
                     If partNo < 128 Then
@@ -720,7 +720,7 @@ Partial Public Class frmMain
                                 ' (data 2, obuf(0) 129, obuf(1) 0). toplam is recomputed because
                                 ' the data byte changed.
                                 data = 2
-                                toplam = CByte(dataCmd + 170) + data
+                                toplam = CByte(dataCmd + SOM) + data
                                 obuf(0) = 129
                                 obuf(1) = 0
                             End If
@@ -738,7 +738,7 @@ Partial Public Class frmMain
                         End If
                     End If
 
-                    sendData(170)       'output START pattern
+                    sendData(SOM)       'output START pattern
                     sendData(dataCmd)  'DATA CMD     = 9
                     sendData(data)     'DATA CHECKSUM
                     For i = 0 To 8
