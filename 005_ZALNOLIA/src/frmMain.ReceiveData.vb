@@ -19,7 +19,7 @@ Partial Public Class frmMain
                 obuf(0) = partNo
                 refTim = instantTmr()
                 SendMessage(messageTypes.message_307_memory_read, "Ornek")
-                ' Progress is kept in tenths of a percent and divided by MAX_FAIL (10) for the
+                ' Progress is kept in tenths of a percent and divided by 10 for the
                 ' bar. For example, startPart 0, endPart 100 and partNo 49 give 500, shown as 50%.
                 ' endPart must differ from startPart.
                 percent = FormatNumber((1 * (partNo + 1 - startPart) / (endPart - startPart)) * 1000, 0)
@@ -40,10 +40,10 @@ Partial Public Class frmMain
                 If partNo < 128 Then
                     ' At partNo = endPart the ratio passes 1, for example 101/100 gives 1010 and
                     ' so 101%, so the bar is clamped to 100.
-                    If percent \ MAX_FAIL > 100 Then
+                    If percent \ 10 > 100 Then
                         ProgressBar1.Value = 100
                     Else
-                        ProgressBar1.Value = percent \ MAX_FAIL
+                        ProgressBar1.Value = percent \ 10
                     End If
 
                     If chooseDevice = "547" Then
@@ -80,7 +80,7 @@ Partial Public Class frmMain
                     paramWindow.ProgressBar1.Value = 0
                     paramWindow547.ProgressBar1.Value = 0
                 End If
-                If partNo <> 128 And partNo <> 129 Then WriteMessage("PART:" & partNo & " LOADED:     " & percent \ MAX_FAIL & "%   TIME:" & CInt(timeElapsed / 1000) & " s   MESFAIL:" & totalFail, True)
+                If partNo <> 128 And partNo <> 129 Then WriteMessage("PART:" & partNo & " LOADED:     " & percent \ 10 & "%   TIME:" & CInt(timeElapsed / 1000) & " s   MESFAIL:" & totalFail, True)
             Case 3      'Load files into memory
                 obuf(0) = partNo
                 SendMessage(messageTypes.message_307_memory_write, "Ornek")
@@ -94,10 +94,10 @@ Partial Public Class frmMain
                     timeElapsed += 86400000
                 End If
 
-                If percent \ MAX_FAIL > 100 Then
+                If percent \ 10 > 100 Then
                     ProgressBar1.Value = 100
                 Else
-                    ProgressBar1.Value = percent \ MAX_FAIL
+                    ProgressBar1.Value = percent \ 10
                 End If
 
                 If chooseDevice = "547" Then
@@ -129,7 +129,7 @@ Partial Public Class frmMain
                     paramWindow.ProgressBar1.Value = 0
                     paramWindow547.ProgressBar1.Value = 0
                 End If
-                If partNo <> 128 And partNo <> 129 Then WriteMessage("PART:" & partNo & " LOADED:     " & percent \ MAX_FAIL & "%   TIME:" & CInt(timeElapsed / 1000) & " s   MESFAIL:" & totalFail, True)
+                If partNo <> 128 And partNo <> 129 Then WriteMessage("PART:" & partNo & " LOADED:     " & percent \ 10 & "%   TIME:" & CInt(timeElapsed / 1000) & " s   MESFAIL:" & totalFail, True)
             Case 4, 5   'Check limits after loading files
                 obuf(0) = partNo
                 refTim = instantTmr()
@@ -146,7 +146,7 @@ Partial Public Class frmMain
 
                 ' Limit checks never move the bar. They only clear it once the count reaches
                 ' exactly 100%.
-                If percent \ MAX_FAIL = 100 Then ProgressBar1.Value = 0
+                If percent \ 10 = 100 Then ProgressBar1.Value = 0
         End Select
     End Sub
     Public Sub Parameters_Tetikle()
