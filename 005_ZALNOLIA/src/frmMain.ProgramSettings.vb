@@ -602,20 +602,17 @@ Partial Public Class frmMain
 
     Function ibufLen() As Integer
 
-        Dim length_Renamed As Integer
-        Dim len_Renamed As Integer
+        Dim count As Integer
 
         ' inrpt points at the last byte read, not the next one, hence the extra -1. For example,
         ' inrpt 8189 and inwpt 2 give -8188 + 8191 = 3 unread bytes (slots 8190, 0, 1). When inwpt
         ' = inrpt + 1 the result is 0.
-        len_Renamed = inwpt - inrpt - 1
+        count = inwpt - inrpt - 1
 
-        If len_Renamed < 0 Then
-            len_Renamed = len_Renamed + BUFSIZ
+        If count < 0 Then
+            count = count + BUFSIZ
         End If
-        length_Renamed = len_Renamed
-        len_Renamed = 0
-        ibufLen = length_Renamed
+        ibufLen = count
 
     End Function
 
@@ -635,7 +632,6 @@ Partial Public Class frmMain
             inrpt = i
         End If
         readIbuf = inbuf(i)
-        i = 0
 
     End Function
 
