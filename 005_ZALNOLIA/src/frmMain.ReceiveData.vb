@@ -303,16 +303,16 @@ Partial Public Class frmMain
 
 
     Private Function ConvertUnicodeBytesToString(ByVal bt() As Byte) As String
-        Dim unicodeEncoding As New System.Text.ASCIIEncoding
+        Dim ascii As New System.Text.ASCIIEncoding
 
         ' ASCIIEncoding decodes each byte above 127 as "?".
-        Return unicodeEncoding.GetString(bt)
+        Return ascii.GetString(bt)
     End Function
     Private Function ConvertUnicodeBytesToASCIIString(ByVal bt() As Byte) As String
         Dim i As Integer
         Dim c As Integer
 
-        Dim unicodeEncoding As New System.Text.ASCIIEncoding
+        Dim ascii As New System.Text.ASCIIEncoding
         Dim tempArray(bt.Length - 1) As Byte
 
         c = 0
@@ -337,7 +337,7 @@ Partial Public Class frmMain
             resultArray(i) = tempArray(i)
         Next
 
-        Return unicodeEncoding.GetString(resultArray)
+        Return ascii.GetString(resultArray)
     End Function
 
     Private Sub FormatAlarm(ByVal alarm As Integer, ByVal index As Integer, ByVal Type As String)
