@@ -45,14 +45,14 @@ Partial Public Class frmMain
 
                 webMessageResult = getWebMessage(webMessageTypes.web_message_update_version)
 
-                Dim srtHigh As String = Replace(webMessageResult, ".", ",")
+                Dim strHigh As String = Replace(webMessageResult, ".", ",")
 
                 Dim strLow As String = Replace(swVersion, ".", ",")
 
                 ' Both versions become one decimal number in the current culture, with "." turned
                 ' into ",". For example, "2.10" and "2.9" compare as 2.1 and 2.9. If the web call
                 ' fails, getWebMessage returns Nothing, which counts as 0, so no window opens.
-                If CDbl(srtHigh) > CDbl(strLow) Then
+                If CDbl(strHigh) > CDbl(strLow) Then
 
 
                     Dim updateForm As New frmWarning
