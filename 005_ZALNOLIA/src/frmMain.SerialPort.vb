@@ -774,8 +774,8 @@ Partial Public Class frmMain
     Public Function SHR(ByVal lValue As Long, ByVal iBitCount As Integer) As Long
         Dim iBit As Integer
         Dim eBitCount As Integer
-        ' IIf(True, ...) always picks -iBitCount, so this is always a right shift.
-        eBitCount = IIf(True, -iBitCount, iBitCount)
+        ' The count is negated, so this is always a right shift.
+        eBitCount = -iBitCount
 
         On Error GoTo LabelErr
 
