@@ -12,8 +12,8 @@ if ! command -v mono socat Xvfb lpadmin xmessage > /dev/null; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb socat gcc python3 cups printer-driver-cups-pdf x11-utils > /dev/null
 fi
-dotnet build "$root/005_ZALNOLIA/src/ZALNOLIA.vbproj" -nologo -v q
-run="$root/005_ZALNOLIA/src/bin/Debug/net48"
+dotnet build "$root/ZALNOLIA/ZALNOLIA.vbproj" -nologo -v q
+run="$root/ZALNOLIA/bin/Debug/net48"
 cd "$run"
 gcc -shared -fPIC -o "$run/ptyioctl.so" "$root/stubs/ptyioctl.c" -ldl
 pids=()
