@@ -115,7 +115,7 @@ Partial Class frmMain
         Me.NotifyIcon1 = New System.Windows.Forms.NotifyIcon(Me.components)
         Me.alan = New System.Windows.Forms.ColumnHeader
         Me.sehir = New System.Windows.Forms.ColumnHeader
-        Me.Site = New System.Windows.Forms.ColumnHeader
+        Me.SiteColumn = New System.Windows.Forms.ColumnHeader
         Me.seri = New System.Windows.Forms.ColumnHeader
         Me.lstNoktalar = New System.Windows.Forms.ListView
         Me.Id = New System.Windows.Forms.ColumnHeader
@@ -1156,9 +1156,9 @@ Partial Class frmMain
         '
         resources.ApplyResources(Me.sehir, "sehir")
         '
-        'Site
+        'SiteColumn
         '
-        resources.ApplyResources(Me.Site, "Site")
+        resources.ApplyResources(Me.SiteColumn, "Site")
         '
         'seri
         '
@@ -1171,7 +1171,7 @@ Partial Class frmMain
         resources.ApplyResources(Me.lstNoktalar, "lstNoktalar")
         Me.lstNoktalar.AllowColumnReorder = True
         Me.lstNoktalar.BackgroundImage = Nothing
-        Me.lstNoktalar.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.Id, Me.cData, Me.sehir, Me.alan, Me.seri, Me.Site, Me.Telefon, Me.model, Me.Kurulus, Me.Santral, Me.aciklama, Me.durum, Me.PeryodikArama, Me.GSM1No, Me.GSM1Ara, Me.GSM2No, Me.GSM2Ara, Me.GSM3No, Me.GSM3Ara})
+        Me.lstNoktalar.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.Id, Me.cData, Me.sehir, Me.alan, Me.seri, Me.SiteColumn, Me.Telefon, Me.model, Me.Kurulus, Me.Santral, Me.aciklama, Me.durum, Me.PeryodikArama, Me.GSM1No, Me.GSM1Ara, Me.GSM2No, Me.GSM2Ara, Me.GSM3No, Me.GSM3Ara})
         Me.lstNoktalar.ContextMenuStrip = Me.ContextMenuStrip1
         Me.lstNoktalar.Font = Nothing
         Me.lstNoktalar.FullRowSelect = True

@@ -251,7 +251,7 @@ Partial Public Class frmMain
     Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
     Friend WithEvents alan As System.Windows.Forms.ColumnHeader
     Friend WithEvents sehir As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Site As System.Windows.Forms.ColumnHeader
+    Friend WithEvents SiteColumn As System.Windows.Forms.ColumnHeader
     Friend WithEvents seri As System.Windows.Forms.ColumnHeader
     Friend WithEvents lstNoktalar As System.Windows.Forms.ListView
     Friend WithEvents Id As System.Windows.Forms.ColumnHeader
