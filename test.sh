@@ -7,7 +7,7 @@ dotnet build "$root/Tests/ZALNOLIA.Tests.vbproj" -nologo -v q
 dotnet build "$root/AxixvoVan/AxixvoVan.csproj" -nologo -v q
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48"
 if [ -z "${DISPLAY:-}" ]; then
-  Xvfb :97 -screen 0 1280x1024x24 & xvfb=$!
+  Xvfb :97 -screen 0 1280x1024x24 -noreset & xvfb=$!
   trap 'kill $xvfb' EXIT
   export DISPLAY=:97
   sleep 1
